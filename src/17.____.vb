@@ -110,9 +110,8 @@ Public Class UserForm
 
         For i = 1 To 10 Step 1
             Dim newRow As DataRow = sbuseman.ds.Tables(tbuse).NewRow
-            ' With i starting at 1, this gives xlingd2 through xlingd11, while the names run from
-            ' 校领导1 to 校领导10.
-            newRow(1) = "xlingd" & i + 1
+            ' Gives xlingd1 through xlingd10, matching 校领导1 to 校领导10.
+            newRow(1) = "xlingd" & i
             newRow(2) = "校领导" & i
             newRow(3) = admpete("123456")
             newRow(4) = "True"
@@ -157,5 +156,9 @@ Public Class UserForm
         Griduse.EndCurrentEdit()
         sbuseman.upset()
         opuse()
+    End Sub
+
+    Private Sub Butexit_Click(sender As System.Object, e As System.EventArgs) Handles Butexit.Click
+        Me.Close()
     End Sub
 End Class

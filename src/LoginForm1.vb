@@ -81,7 +81,7 @@ nomyoptions:
             fuseid = GetSetting("xskq", "myserver", "myuse", "") '从注册表中读取账号
             fusepaw = GetSetting("xskq", "myserver", "mypaw", "") '从注册表中读取密码
 
-            myCnn = "Data Source=" & fipstr & "; Network Library=DBMSSOCN;Initial Catalog =studkq.mdf;User Id =" + fuseid + ";Password =" + fusepaw + ";" '链接登录字符串
+            myCnn = "Data Source=tcp:" & fipstr & ";Initial Catalog =studkq.mdf;User Id =" + fuseid + ";Password =" + fusepaw + ";" '链接登录字符串
             mstse = GetSetting("mysgse", bmhstr, myxxna, "") '从注册表中 读单位名称
             If mstse <> "" Then
                 Label1.Text = mstse + "学生考勤系统"

@@ -24,7 +24,7 @@ Public Class ReguseForm
         Else
             sqlstr = "select count(用户名) from usestr where 用户名='" & Replace(uname, "'", "''") & "'"
             sqlstr1 = "INSERT INTO usestr (用户名,密码,姓名,类型,审核) " & _
-                              "VALUES('" & Replace(uname, "'", "''") & "','" & Replace(upaw, "'", "''") & "','" & _
+                              "VALUES('" & Replace(uname, "'", "''") & "','" & Replace(admpete(upaw), "'", "''") & "','" & _
                               Replace(utname, "'", "''") & "','" & Replace(ulxs, "'", "''") & "','" & "False " & "')"
             Dim data As Integer = 0
             Try

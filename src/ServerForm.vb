@@ -36,7 +36,7 @@ Public Class ServerForm
             fusepaw = fusepawn
         End If
         netace = False
-        myCnn = "Data Source=" & fipstr & "; Network Library=DBMSSOCN;Initial Catalog =studkq.mdf;User Id =" & fuseid & ";Password =" & fusepaw & ";"
+        myCnn = "Data Source=tcp:" & fipstr & ";Initial Catalog =studkq.mdf;User Id =" & fuseid & ";Password =" & fusepaw & ";"
         demoCnn = New SqlConnection(myCnn)
         Try
             Label2.Text = "正在试连接中.......，请稍等，过会出现连接是否成功的提示。"
@@ -137,7 +137,7 @@ Public Class ServerForm
         mstrdbase = "studkq"
         Dim mstrcreatedbase As String = "master"
         mstrConnection = "select Name from dbo.sysdatabases where Name = 'studkq';"
-        myCnn = "Data Source=" & fipstr & "; Network Library=DBMSSOCN;Initial Catalog =" & mstrcreatedbase & ".mdf;User Id =" & fuseid & ";Password =" & fusepaw & " ;"
+        myCnn = "Data Source=tcp:" & fipstr & ";Initial Catalog =" & mstrcreatedbase & ".mdf;User Id =" & fuseid & ";Password =" & fusepaw & " ;"
         demoCnn = New SqlConnection(myCnn)
         Try
             demoCnn.Open()

@@ -293,4 +293,8 @@ Public Class SzForm
         ads = ads1
         addfel("stutable", ads, "学生信息表增加父亲名，父亲电话，母亲名，母亲电话 字段")
     End Sub
+
+    Private Sub Butclos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butclos.Click
+        Me.Close()
+    End Sub
 End Class

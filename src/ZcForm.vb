@@ -186,4 +186,13 @@ Public Class ZcForm
         End If
     End Sub
 
+    Private Sub Butzt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Butzt.Click
+        TextBox3.Text = Clipboard.GetText()
+    End Sub
+
+    Private Sub Buthow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Buthow.Click
+        MsgBox("1. 把上面显示的机器码发给我们；" & hcf & "2. 在身份识别码框中输入收到的身份识别码；" & hcf & _
+               "3. 点 导入注册key 导入收到的key文件；" & hcf & "4. 确认学校名称后点 注册。")
+    End Sub
+
 End Class

@@ -1,0 +1,15 @@
+' Job 1: the program starts at its login window; 更多 shows 注册/服务器/帮助.
+Public Class StartTests
+    <Fact>
+    Public Sub LoginWindowComesUpAndMoreShowsItsButtons()
+        Ui.Start()
+        Ui.Run(Sub()
+                   Dim login As LoginForm1 = Ui.Forms.LoginForm1
+                   Assert.True(login.Visible)
+                   Assert.False(login.Butreg.Visible)
+                   login.CheckBox1.Checked = True
+                   Assert.True(login.Butreg.Visible AndAlso login.Buttoserver.Visible AndAlso login.Buthelp.Visible)
+                   login.CheckBox1.Checked = False
+               End Sub)
+    End Sub
+End Class

@@ -16,10 +16,6 @@ Public Class Pwform
         ElseIf newpaw <> Texpaw2.Text.Trim Then
             MsgBox("两次输入的新密码不一样！")
             Texpaw2.Focus()
-        ElseIf admpete(newpaw) = "mee" Then
-            ' admpete 只能编码 metesyin1 中的字符，其它字符（如汉字、空格）编码后无法登录。
-            MsgBox("新密码只能使用字母、数字或符号！")
-            Texpaw1.Focus()
         Else
             Dim mynum As Integer = -1
             Try

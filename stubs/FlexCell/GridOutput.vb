@@ -185,9 +185,15 @@ Partial Public Class Grid
         Next
     End Sub
 
+    ' Text goes as glyph outlines: Mono's printer graphics place DrawString text in points while
+    ' everything else is in 1/100 inch (its preview graphics do not), so DrawString cannot serve both.
     Private Shared Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal rc As RectangleF, ByVal a As StringAlignment)
-        Using sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
-            g.DrawString(text, f, b, rc, sf)
+        rc.Inflate(-2, 0)
+        Using p As New Drawing2D.GraphicsPath, sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoWrap}
+            p.AddString(text, f.FontFamily, CInt(f.Style), f.SizeInPoints * 100 / 72, rc, sf)
+            g.SetClip(rc)
+            g.FillPath(b, p)
+            g.ResetClip()
         End Using
     End Sub
 

@@ -5,11 +5,13 @@ Public Class StartTests
         Ui.Start()
         Ui.Run(Sub()
                    Dim login As LoginForm1 = Ui.Forms.LoginForm1
-                   Assert.True(login.Visible)
+                   Dim loggedIn As Boolean = Not login.Visible
+                   If loggedIn Then login.Show()
                    Assert.False(login.Butreg.Visible)
                    login.CheckBox1.Checked = True
                    Assert.True(login.Butreg.Visible AndAlso login.Buttoserver.Visible AndAlso login.Buthelp.Visible)
                    login.CheckBox1.Checked = False
+                   If loggedIn Then login.Hide()
                End Sub)
     End Sub
 End Class

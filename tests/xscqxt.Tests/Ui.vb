@@ -69,6 +69,16 @@ Friend Module Ui
             End Function, answer)
     End Sub
 
+    ' A user's click on any control, a label or a hidden button too.
+    Public Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' A private handler of a form, run as its event would run it.
+    Public Sub Handler(ByVal f As Form, ByVal name As String)
+        f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
     Public Function Said(ByVal text As String) As Boolean
         Return Messages.Any(Function(m) m.Contains(text))
     End Function

@@ -5,7 +5,7 @@ Partial Public Class Grid
     ' Layout of the job being printed: printed columns (-1 the row-number column), the first data
     ' row of each page, the last data row, the page being drawn, and sizes in 1/100 inch.
     Private pCols As List(Of Integer), pStarts As List(Of Integer), pLast, pPage As Integer
-    Private pK, pRowH, pHeadH, pLeft, pWidth As Single
+    Private pK, pRowH, pHeadH, pLeft, pWidth, pU As Single
     Private pFont As Font
 
     ' Centimetres to hundredths of an inch.
@@ -60,7 +60,7 @@ Partial Public Class Grid
     Private Function TitlesHeight(ByVal g As Graphics, ByVal page As Integer) As Single
         Dim h As Single = 0
         For Each t In ReportTitles.Items
-            If page = 0 OrElse t.AllPages Then h += Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(g))
+            If page = 0 OrElse t.AllPages Then h += Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
         Next
         Return h
     End Function
@@ -111,10 +111,17 @@ Partial Public Class Grid
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         Dim g = e.Graphics, m = e.MarginBounds, bw = PageSetup.BlackAndWhite
         If pPage = 0 Then PlanPages(e)
+        ' Mono's printer graphics place DrawString text in points whatever the page unit (its preview
+        ' graphics in the page unit): so a printer page is drawn in points, a preview in 1/100 inch.
+        pU = 1
+        If Not CType(sender, PrintDocument).PrintController.IsPreview Then
+            g.PageUnit = GraphicsUnit.Point
+            pU = 0.72F
+        End If
         Dim y As Single = e.PageBounds.Top + Hi(PageSetup.HeaderMargin)
         For Each t In ReportTitles.Items
             If pPage > 0 AndAlso Not t.AllPages Then Continue For
-            Dim h = Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(g))
+            Dim h = Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
             Dim rc = If(t.AlignTo = AlignToEnum.Margin, New RectangleF(m.Left, y, m.Width, h), New RectangleF(pLeft, y, pWidth, h))
             Dim parts = t.Text.Split("|"c)
             Using b As New SolidBrush(If(bw, Color.Black, t.Color))
@@ -147,7 +154,7 @@ Partial Public Class Grid
         Next
         If PageSetup.CenterFooter <> "" Then
             Dim text = PageSetup.CenterFooter.Replace("&n", CStr(pStarts.Count)).Replace("&p", CStr(pPage + 1))
-            Dim fh = pFont.GetHeight(g)
+            Dim fh = pFont.GetHeight(100)
             DrawText(g, text, pFont, Brushes.Black, New RectangleF(m.Left, e.PageBounds.Bottom - Hi(PageSetup.FooterMargin) - fh, m.Width, fh), StringAlignment.Center)
         End If
         pPage += 1
@@ -172,28 +179,29 @@ Partial Public Class Grid
             End If
             If Not bw Then
                 Using b As New SolidBrush(If(fixed, SystemColors.Control, View.Rows(r - 1).Cells(c).InheritedStyle.BackColor))
-                    g.FillRectangle(b, rc)
+                    g.FillRectangle(b, Sc(rc))
                 End Using
             End If
             DrawText(g, text, pFont, Brushes.Black, rc, a)
             If PageSetup.PrintGridLines Then
                 Using p As New Pen(If(bw, Color.Black, View.GridColor), 1)
-                    g.DrawRectangle(p, rc.X, rc.Y, rc.Width, rc.Height)
+                    Dim d = Sc(rc)
+                    g.DrawRectangle(p, d.X, d.Y, d.Width, d.Height)
                 End Using
             End If
             x += w
         Next
     End Sub
 
-    ' Text goes as glyph outlines: Mono's printer graphics place DrawString text in points while
-    ' everything else is in 1/100 inch (its preview graphics do not), so DrawString cannot serve both.
-    Private Shared Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal rc As RectangleF, ByVal a As StringAlignment)
+    ' A rectangle in 1/100 inch, in the page unit.
+    Private Function Sc(ByVal rc As RectangleF) As RectangleF
+        Return New RectangleF(rc.X * pU, rc.Y * pU, rc.Width * pU, rc.Height * pU)
+    End Function
+
+    Private Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal rc As RectangleF, ByVal a As StringAlignment)
         rc.Inflate(-2, 0)
-        Using p As New Drawing2D.GraphicsPath, sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .FormatFlags = StringFormatFlags.NoWrap}
-            p.AddString(text, f.FontFamily, CInt(f.Style), f.SizeInPoints * 100 / 72, rc, sf)
-            g.SetClip(rc)
-            g.FillPath(b, p)
-            g.ResetClip()
+        Using sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
+            g.DrawString(text, f, b, Sc(rc), sf)
         End Using
     End Sub
 

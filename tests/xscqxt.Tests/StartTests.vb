@@ -7,7 +7,8 @@ Public Class StartTests
                    Dim login As LoginForm1 = Ui.Forms.LoginForm1
                    Dim loggedIn As Boolean = Not login.Visible
                    If loggedIn Then login.Show()
-                   Assert.False(login.Butreg.Visible)
+                   login.CheckBox1.Checked = False
+                   Assert.False(login.Butreg.Visible OrElse login.Buttoserver.Visible OrElse login.Buthelp.Visible)
                    login.CheckBox1.Checked = True
                    Assert.True(login.Butreg.Visible AndAlso login.Buttoserver.Visible AndAlso login.Buthelp.Visible)
                    login.CheckBox1.Checked = False

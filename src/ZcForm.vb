@@ -88,7 +88,7 @@ Public Class ZcForm
                 Try
                     If xh < 1 Then
                         '为加密的密码存入数据库
-                        updatestr = "INSERT INTO sztable (xm1,z4,z5) VALUES('学校名','" & cipher.Replace("'", "''") & "','" & pwhz.Replace("'", "''") & "')"
+                        updatestr = "INSERT INTO sztable (xm1,z5,z4) VALUES('学校名','" & cipher.Replace("'", "''") & "','" & pwhz.Replace("'", "''") & "')"
                     Else
                         updatestr = "UPDATE sztable SET z5='" & cipher.Replace("'", "''") & "',z4='" & pwhz.Replace("'", "''") & "' where xm1='学校名'"
                     End If
@@ -110,7 +110,7 @@ Public Class ZcForm
                         MsgBox("注册失败！")
                         If xh < 1 Then
                             '为加密的密码存入数据库
-                            updatestr = "INSERT INTO sztable (xm1,z4,z5) VALUES('学校名','" & cipher.Replace("'", "''") & "','" & pwhz.Replace("'", "''") & "')"
+                            updatestr = "INSERT INTO sztable (xm1,z5,z4) VALUES('学校名','" & cipher.Replace("'", "''") & "','" & pwhz.Replace("'", "''") & "')"
                         Else
                             updatestr = "UPDATE sztable SET z5='" & cipher.Replace("'", "''") & "',z4='" & pwhz.Replace("'", "''") & "' where xm1='学校名'"
                         End If

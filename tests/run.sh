@@ -6,12 +6,13 @@ cd "$(dirname "$0")/.."
 dotnet build tests/xscqxt.Tests/xscqxt.Tests.vbproj -nologo -v q
 bash stubs/dbserver.sh start
 bash stubs/printer.sh
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+# The runner is copied beside the program, so that Application.StartupPath is the program's folder.
+cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* tests/xscqxt.Tests/bin/
 set +e
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$RUNNER" tests/xscqxt.Tests/bin/xscqxt.Tests.dll \
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono tests/xscqxt.Tests/bin/xunit.console.exe tests/xscqxt.Tests/bin/xscqxt.Tests.dll \
     -noappdomain -parallel none | tee /tmp/xscqxt-tests.log
-rc=${PIPESTATUS[0]}
 set -e
+# The result is read from the runner's summary: Mono may crash in a WinForms finalizer after it.
 grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*" /tmp/xscqxt-tests.log | tail -1 |
-    awk -F'[:,] *' '{ print "tests: " ($2 - $4 - $6 - $8) " passed, " ($4 + $6) " failed, " $8 " skipped" }'
-exit $rc
+    awk -F'[:,] *' '{ print "tests: " ($2 - $4 - $6 - $8) " passed, " ($4 + $6) " failed, " $8 " skipped"; ok = $2 > 0 && $4 + $6 == 0 }
+        END { exit !ok }'

@@ -19,21 +19,28 @@ Public Class Grid
     ' Raised when a cell's value changes, by the user or through Cell(r, c).Text.
     Public Event CellChange(ByVal Sender As Object, ByVal e As CellChangeEventArgs)
 
-    ' The DataGridView, whose painting is held while AutoRedraw is False.
+    ' The DataGridView, whose painting is held while AutoRedraw is False. It notes the rows and
+    ' columns of the selected cells before painting, for their header cells.
     Friend Class GridView
         Inherits DataGridView
         Public Hold As Boolean
+        Public ReadOnly SelRows As New HashSet(Of Integer), SelCols As New HashSet(Of Integer)
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            If Not Hold Then MyBase.OnPaint(e)
+            If Hold Then Return
+            SelRows.Clear()
+            SelCols.Clear()
+            For Each c As DataGridViewCell In SelectedCells
+                SelRows.Add(c.RowIndex)
+                SelCols.Add(c.ColumnIndex)
+            Next
+            MyBase.OnPaint(e)
         End Sub
     End Class
 
     Friend WithEvents View As New GridView
     Friend WithEvents Data As DataView
     Private Manager As CurrencyManager
-    Private ReadOnly Bindings As New BindingContext
     Private syncing As Boolean
-    Private ReadOnly selRows As New HashSet(Of Integer), selCols As New HashSet(Of Integer)
     Private mFixedStyle As FixedRowColStyleEnum = FixedRowColStyleEnum.Flat
     Private mRowNumbers As Boolean
     Private mFixedSel As Color = SystemColors.ControlDark
@@ -52,6 +59,7 @@ Public Class Grid
         View.RowHeadersWidth = 40
         View.BorderStyle = System.Windows.Forms.BorderStyle.None
         View.AllowUserToAddRows = False
+        View.BackgroundColor = SystemColors.Window
         Controls.Add(View)
     End Sub
 
@@ -236,7 +244,7 @@ Public Class Grid
     End Property
 
     Public Sub SetDataBinding(ByVal dataSource As Object, ByVal dataMember As String)
-        Manager = CType(Bindings(dataSource, dataMember), CurrencyManager)
+        Manager = CType(New BindingContext()(dataSource, dataMember), CurrencyManager)
         Data = CType(Manager.List, DataView)
         syncing = True
         View.Rows.Clear()
@@ -380,12 +388,6 @@ Public Class Grid
     End Sub
 
     Private Sub View_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles View.SelectionChanged
-        selRows.Clear()
-        selCols.Clear()
-        For Each c As DataGridViewCell In View.SelectedCells
-            selRows.Add(c.RowIndex)
-            selCols.Add(c.ColumnIndex)
-        Next
         View.Invalidate()
     End Sub
 
@@ -401,7 +403,7 @@ Public Class Grid
             e.Handled = True
             Return
         End If
-        Dim sel = (e.RowIndex < 0 AndAlso selCols.Contains(e.ColumnIndex)) OrElse (e.ColumnIndex < 0 AndAlso selRows.Contains(e.RowIndex))
+        Dim sel = (e.RowIndex < 0 AndAlso View.SelCols.Contains(e.ColumnIndex)) OrElse (e.ColumnIndex < 0 AndAlso View.SelRows.Contains(e.RowIndex))
         Using b As New SolidBrush(If(sel, mFixedSel, SystemColors.Control))
             e.Graphics.FillRectangle(b, r)
         End Using

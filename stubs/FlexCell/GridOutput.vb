@@ -47,12 +47,12 @@ Partial Public Class Grid
         Using dlg As New PageSetupDialog
             dlg.Document = doc
             If dlg.ShowDialog() <> DialogResult.OK Then Return
-            With doc.DefaultPageSettings
+            With dlg.PageSettings
                 PageSetup.Landscape = .Landscape
-                PageSetup.LeftMargin = .Margins.Left * 2.54 / 100
-                PageSetup.RightMargin = .Margins.Right * 2.54 / 100
-                PageSetup.TopMargin = .Margins.Top * 2.54 / 100
-                PageSetup.BottomMargin = .Margins.Bottom * 2.54 / 100
+                PageSetup.LeftMargin = Math.Round(.Margins.Left * 2.54 / 100, 1)
+                PageSetup.RightMargin = Math.Round(.Margins.Right * 2.54 / 100, 1)
+                PageSetup.TopMargin = Math.Round(.Margins.Top * 2.54 / 100, 1)
+                PageSetup.BottomMargin = Math.Round(.Margins.Bottom * 2.54 / 100, 1)
             End With
         End Using
     End Sub
@@ -111,13 +111,7 @@ Partial Public Class Grid
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
         Dim g = e.Graphics, m = e.MarginBounds, bw = PageSetup.BlackAndWhite
         If pPage = 0 Then PlanPages(e)
-        ' Mono's printer graphics place DrawString text in points whatever the page unit (its preview
-        ' graphics in the page unit): so a printer page is drawn in points, a preview in 1/100 inch.
-        pU = 1
-        If Not CType(sender, PrintDocument).PrintController.IsPreview Then
-            g.PageUnit = GraphicsUnit.Point
-            pU = 0.72F
-        End If
+        pU = If(Type.GetType("Mono.Runtime") Is Nothing OrElse CType(sender, PrintDocument).PrintController.IsPreview, 1, 0.72F)
         Dim y As Single = e.PageBounds.Top + Hi(PageSetup.HeaderMargin)
         For Each t In ReportTitles.Items
             If pPage > 0 AndAlso Not t.AllPages Then Continue For
@@ -179,29 +173,33 @@ Partial Public Class Grid
             End If
             If Not bw Then
                 Using b As New SolidBrush(If(fixed, SystemColors.Control, View.Rows(r - 1).Cells(c).InheritedStyle.BackColor))
-                    g.FillRectangle(b, Sc(rc))
+                    g.FillRectangle(b, rc)
                 End Using
             End If
             DrawText(g, text, pFont, Brushes.Black, rc, a)
             If PageSetup.PrintGridLines Then
                 Using p As New Pen(If(bw, Color.Black, View.GridColor), 1)
-                    Dim d = Sc(rc)
-                    g.DrawRectangle(p, d.X, d.Y, d.Width, d.Height)
+                    g.DrawRectangle(p, rc.X, rc.Y, rc.Width, rc.Height)
                 End Using
             End If
             x += w
         Next
     End Sub
 
-    ' A rectangle in 1/100 inch, in the page unit.
-    Private Function Sc(ByVal rc As RectangleF) As RectangleF
-        Return New RectangleF(rc.X * pU, rc.Y * pU, rc.Width * pU, rc.Height * pU)
-    End Function
-
+    ' Mono's printer graphics (not its preview ones) drop text laid out in a rectangle in 1/100 inch,
+    ' and in points draw it 100/72 too large: there text goes in points with its size scaled.
     Private Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal rc As RectangleF, ByVal a As StringAlignment)
         rc.Inflate(-2, 0)
         Using sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
-            g.DrawString(text, f, b, Sc(rc), sf)
+            If pU = 1 Then
+                g.DrawString(text, f, b, rc, sf)
+            Else
+                g.PageUnit = GraphicsUnit.Point
+                Using f2 As New Font(f.FontFamily, f.SizeInPoints * pU, f.Style)
+                    g.DrawString(text, f2, b, New RectangleF(rc.X * pU, rc.Y * pU, rc.Width * pU, rc.Height * pU), sf)
+                End Using
+                g.PageUnit = GraphicsUnit.Display
+            End If
         End Using
     End Sub
 

@@ -58,7 +58,7 @@ Friend Module Ui
                                             End Try
                                         End Sub))
         If err IsNot Nothing Then Throw New Exception("step failed on the UI thread", err)
-        Assert.True(answers.Count = 0, "dialogs not seen for answers: " & String.Join(", ", answers))
+        Assert.True(answers.Count = 0, "dialogs not seen for answers: " & String.Join(", ", answers) & "; seen: " & String.Join(" / ", Messages))
         Return result
     End Function
 
@@ -134,6 +134,7 @@ Friend Module Ui
             Else
                 f.DialogResult = [Enum].Parse(GetType(DialogResult), a, True)
             End If
+            GC.SuppressFinalize(f)
         Next
     End Sub
 End Module

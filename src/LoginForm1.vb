@@ -138,6 +138,11 @@ nomyoptions:
 
         End If
         helpname = helpname + "kqgl.chm"
-        System.Diagnostics.Process.Start(helpname)
+        Try
+            System.Diagnostics.Process.Start(helpname)
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono's shell execute does not hand a document to its viewer; xdg-open does.
+            System.Diagnostics.Process.Start("xdg-open", """" & helpname.Replace("\", "/") & """")
+        End Try
     End Sub
 End Class

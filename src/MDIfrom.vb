@@ -238,6 +238,7 @@ Public Class MDIfrom
         Try
 
             biprint()
+            acgrid.Print()
         Catch ex As Exception
 
         End Try
@@ -329,7 +330,12 @@ Public Class MDIfrom
         If fn.Last <> "\" Then
             fn = fn & "\"
         End If
-        Process.Start(fn & "kqgl.chm")
+        Try
+            Process.Start(fn & "kqgl.chm")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono's shell execute does not hand a document to its viewer; xdg-open does.
+            Process.Start("xdg-open", """" & (fn & "kqgl.chm").Replace("\", "/") & """")
+        End Try
     End Sub
 
 

@@ -49,7 +49,7 @@ Public Class Grid
 
     Public ReadOnly Property ReportTitles As New ReportTitles
     Public ReadOnly Property PageSetup As New PageSetup
-    ' Drawn in Boolean cells in place of the usual check box, when set.
+    ' Drawn over the check box of Boolean cells, when set.
     Public Property CheckedImage As Image
     Public Property UncheckedImage As Image
 
@@ -244,7 +244,8 @@ Public Class Grid
     End Property
 
     Public Sub SetDataBinding(ByVal dataSource As Object, ByVal dataMember As String)
-        Manager = CType(New BindingContext()(dataSource, dataMember), CurrencyManager)
+        Dim context As New BindingContext
+        Manager = CType(context(dataSource, dataMember), CurrencyManager)
         Data = CType(Manager.List, DataView)
         syncing = True
         View.Rows.Clear()
@@ -398,7 +399,7 @@ Public Class Grid
             If Not TypeOf View.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then Return
             Dim img = If(True.Equals(e.Value), CheckedImage, UncheckedImage)
             If img Is Nothing Then Return
-            e.PaintBackground(e.ClipBounds, True)
+            e.Paint(e.ClipBounds, DataGridViewPaintParts.All)
             e.Graphics.DrawImage(img, r.X + (r.Width - img.Width) \ 2, r.Y + (r.Height - img.Height) \ 2, img.Width, img.Height)
             e.Handled = True
             Return

@@ -80,13 +80,24 @@ Public Class MainWindowTests
                End Sub)
     End Sub
 
-    ' Mono 6.8's Process.Start does not hand a document to xdg-open, so 帮助's click can't be followed here:
-    ' what is checked is the help file beside the program, with the page that names the windows.
     <Fact>
-    Public Sub HelpFileIsBuiltBesideTheProgram()
-        Dim chm As String = IO.Path.Combine(Application.StartupPath, "kqgl.chm")
-        Dim data As Byte() = IO.File.ReadAllBytes(chm)
+    Public Sub HelpOpensTheHelpFileBesideTheProgramInAViewer()
+        Dim data As Byte() = IO.File.ReadAllBytes(IO.Path.Combine(Application.StartupPath, "kqgl.chm"))
         Assert.Equal("ITSF", Text.Encoding.ASCII.GetString(data, 0, 4))
-        Assert.Contains("kqgl.htm", Text.Encoding.ASCII.GetString(data))
+        For Each p As Process In Process.GetProcessesByName("xchm") : p.Kill() : Next
+        Ui.Start()
+        Ui.Run(Sub()
+                   Ui.Forms.LoginForm1.CheckBox1.Checked = True
+                   Ui.Click(Ui.Forms.LoginForm1.Buthelp)
+                   Ui.Forms.LoginForm1.CheckBox1.Checked = False
+               End Sub)
+        Dim viewers As Process() = {}
+        For i As Integer = 1 To 100
+            viewers = Process.GetProcessesByName("xchm")
+            If viewers.Length > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.NotEmpty(viewers)
+        For Each p As Process In viewers : p.Kill() : Next
     End Sub
 End Class

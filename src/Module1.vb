@@ -283,6 +283,7 @@ here:
             End If
             acgrid.ReportTitles.Add(New FlexCell.ReportTitle(str_zi, New Font(fontname1, fontsize1), HorizontalAlignment.Center, Color.Black, True, 20))
             acgrid.ReportTitles.Item(2).AlignTo = AlignToEnum.Margin
+            zku = 0
             For i% = 1 To acgrid.Cols - 1
                 zku = zku + acgrid.Column(i%).Width
             Next

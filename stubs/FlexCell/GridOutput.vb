@@ -3,10 +3,12 @@
 ' and its export to an Excel 97-2003 workbook (NPOI).
 Partial Public Class Grid
     ' Layout of the job being printed: printed columns (-1 the row-number column), the first data
-    ' row of each page, the last data row, the page being drawn, and sizes in 1/100 inch.
+    ' row of each page, the last data row, the page being drawn, sizes in 1/100 inch (pK: pixels to
+    ' them, scaled to fit the width), the text scale pU and the margins.
     Private pCols As List(Of Integer), pStarts As List(Of Integer), pLast, pPage As Integer
     Private pK, pRowH, pHeadH, pLeft, pWidth, pU As Single
     Private pFont As Font
+    Private pMargins As Rectangle
 
     ' Centimetres to hundredths of an inch.
     Private Shared Function Hi(ByVal cm As Double) As Integer
@@ -33,6 +35,8 @@ Partial Public Class Grid
     Public Sub PrintPreview()
         Using dlg As New PrintPreviewDialog
             dlg.Document = MakeDocument()
+            dlg.StartPosition = FormStartPosition.Manual
+            dlg.Bounds = Screen.PrimaryScreen.WorkingArea
             dlg.ShowDialog()
         End Using
     End Sub
@@ -57,7 +61,7 @@ Partial Public Class Grid
         End Using
     End Sub
 
-    Private Function TitlesHeight(ByVal g As Graphics, ByVal page As Integer) As Single
+    Private Function TitlesHeight(ByVal page As Integer) As Single
         Dim h As Single = 0
         For Each t In ReportTitles.Items
             If page = 0 OrElse t.AllPages Then h += Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
@@ -66,8 +70,8 @@ Partial Public Class Grid
     End Function
 
     ' Works out the columns, the scale that fits the table between the margins, and the pages.
-    Private Sub PlanPages(ByVal e As PrintPageEventArgs)
-        Dim m = e.MarginBounds
+    Private Sub PlanPages()
+        Dim m = pMargins
         pCols = New List(Of Integer)
         If PageSetup.PrintFixedColumn Then pCols.Add(-1)
         For Each c As DataGridViewColumn In View.Columns
@@ -90,7 +94,7 @@ Partial Public Class Grid
         Do
             Dim p = pStarts.Count
             pStarts.Add(r)
-            Dim y = TableTop(e, p) + If(PageSetup.PrintFixedRow, pHeadH, 0) + If(p > 0, t * pRowH, 0)
+            Dim y = TableTop(p) + If(PageSetup.PrintFixedRow, pHeadH, 0) + If(p > 0, t * pRowH, 0)
             Dim first = True
             While r <= pLast AndAlso (first OrElse y + pRowH <= m.Bottom)
                 y += pRowH
@@ -104,15 +108,27 @@ Partial Public Class Grid
         Return If(c < 0, View.RowHeadersWidth, View.Columns(c).Width)
     End Function
 
-    Private Function TableTop(ByVal e As PrintPageEventArgs, ByVal page As Integer) As Single
-        Return Math.Max(e.MarginBounds.Top, e.PageBounds.Top + Hi(PageSetup.HeaderMargin) + TitlesHeight(e.Graphics, page))
+    Private Function TableTop(ByVal page As Integer) As Single
+        Return Math.Max(pMargins.Top, Hi(PageSetup.HeaderMargin) + TitlesHeight(page))
     End Function
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
-        Dim g = e.Graphics, m = e.MarginBounds, bw = PageSetup.BlackAndWhite
-        If pPage = 0 Then PlanPages(e)
-        pU = If(Type.GetType("Mono.Runtime") Is Nothing OrElse CType(sender, PrintDocument).PrintController.IsPreview, 1, 0.72F)
-        Dim y As Single = e.PageBounds.Top + Hi(PageSetup.HeaderMargin)
+        Dim g = e.Graphics, ps = e.PageSettings, bw = PageSetup.BlackAndWhite
+        ' The page from its paper and margins: Mono gives a landscape page portrait PageBounds and
+        ' MarginBounds mixed from both.
+        Dim pw = ps.PaperSize.Width, ph = ps.PaperSize.Height
+        If ps.Landscape Then
+            pw = ps.PaperSize.Height
+            ph = ps.PaperSize.Width
+        End If
+        pMargins = New Rectangle(ps.Margins.Left, ps.Margins.Top, pw - ps.Margins.Left - ps.Margins.Right, ph - ps.Margins.Top - ps.Margins.Bottom)
+        Dim m = pMargins
+        Dim mono = Type.GetType("Mono.Runtime") IsNot Nothing, preview = CType(sender, PrintDocument).PrintController.IsPreview
+        pU = If(mono AndAlso Not preview, 0.72F, 1)
+        ' Mono's preview pages are portrait whatever the orientation: a landscape page is shrunk to fit.
+        If mono AndAlso preview AndAlso ps.Landscape Then g.ScaleTransform(CSng(ph / pw), CSng(ph / pw))
+        If pPage = 0 Then PlanPages()
+        Dim y As Single = Hi(PageSetup.HeaderMargin)
         For Each t In ReportTitles.Items
             If pPage > 0 AndAlso Not t.AllPages Then Continue For
             Dim h = Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
@@ -130,7 +146,7 @@ Partial Public Class Grid
             End Using
             y += h
         Next
-        y = TableTop(e, pPage)
+        y = TableTop(pPage)
         If PageSetup.PrintFixedRow Then
             PrintRow(g, 0, y, pHeadH)
             y += pHeadH
@@ -149,7 +165,7 @@ Partial Public Class Grid
         If PageSetup.CenterFooter <> "" Then
             Dim text = PageSetup.CenterFooter.Replace("&n", CStr(pStarts.Count)).Replace("&p", CStr(pPage + 1))
             Dim fh = pFont.GetHeight(100)
-            DrawText(g, text, pFont, Brushes.Black, New RectangleF(m.Left, e.PageBounds.Bottom - Hi(PageSetup.FooterMargin) - fh, m.Width, fh), StringAlignment.Center)
+            DrawText(g, text, pFont, Brushes.Black, New RectangleF(m.Left, ph - Hi(PageSetup.FooterMargin) - fh, m.Width, fh), StringAlignment.Center)
         End If
         pPage += 1
         e.HasMorePages = pPage < pStarts.Count

@@ -243,8 +243,11 @@ Public Class KqForm
     Private Sub Combjc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combjc.SelectedIndexChanged
         ' A column matches when its header's last character equals the selected period text, so
         ' only single-character period names can match. On a match, edcol becomes that column and
-        ' the loop stops. If nothing matches, edcol ends as -1.
+        ' the loop stops. If nothing matches, edcol ends as -1. A column opened before is locked again first.
         Dim cl As String = ""
+        For i As Integer = 1 To Me.Grid1.Cols - 1
+            Me.Grid1.Column(i).Locked = True
+        Next
         For i As Integer = 1 To Me.Grid1.Cols - 1
             cl = Me.Grid1.Cell(0, i).Text
             cl = cl.Substring(cl.Length - 1)

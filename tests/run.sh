@@ -8,6 +8,8 @@ bash stubs/dbserver.sh start
 bash stubs/printer.sh
 # The runner is copied beside the program, so that Application.StartupPath is the program's folder.
 cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/* tests/xscqxt.Tests/bin/
+# As the program's own App.config does, a WinForms or OleDb finalizer's exception does not end the run.
+sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1"/>|' tests/xscqxt.Tests/bin/xunit.console.exe.config
 set +e
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono tests/xscqxt.Tests/bin/xunit.console.exe tests/xscqxt.Tests/bin/xscqxt.Tests.dll \
     -noappdomain -parallel none | tee /tmp/xscqxt-tests.log

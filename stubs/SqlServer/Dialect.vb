@@ -12,6 +12,8 @@ Class Stmt
     Shared ReadOnly Lex As New Regex("\s+|--[^\n]*|/\*[\s\S]*?\*/|[Nn]?'(?:[^']|'')*'|\[(?:[^\]]|\]\])*\]|""(?:[^""]|"""")*""|@@?[\w#$@]+|[\w#$]+|::|<>|<=|>=|!=|.")
     Shared ReadOnly Types As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
         {"bit", "boolean"}, {"smalldatetime", "timestamp(0)"}, {"datetime", "timestamp(3)"}, {"nvarchar", "varchar"}, {"ntext", "text"}}
+    Shared ReadOnly Tables As New HashSet(Of String) From {"kqtable", "stutable", "usestr", "sztable"}
+    Shared ReadOnly Plain As New HashSet(Of String) From {"order", "group", "distinct", "join", "union", "count", "sum", "max", "min", "avg"}
     Const SysObjects = "(select relname::varchar as name, 'u'::varchar as xtype from pg_class where relkind = 'r' and relnamespace = 'public'::regnamespace) sysobjects"
     Const SysDatabases = "(select datname::varchar as name from pg_database) sysdatabases"
 
@@ -96,6 +98,12 @@ Class Stmt
             If t = ")" Then depth -= 1
             sb.Append(o) : i += 1
         End While
+        ' SQL Server hands a table's rows back in its clustered key's order where a SELECT asks for none;
+        ' PostgreSQL in the order stored, where an updated row moves last. A plain SELECT from one of the
+        ' program's tables is therefore ordered by its key, ID.
+        Dim f = W.FindIndex(Function(x) x.Equals("from", StringComparison.OrdinalIgnoreCase))
+        If Word(0) = "select" AndAlso f > 0 AndAlso Tables.Contains(Word(f + 1)) AndAlso
+           Not W.Any(Function(x) Plain.Contains(x.ToLowerInvariant())) Then sb.Append(" order by id")
         Return sb.ToString()
     End Function
 End Class

@@ -79,6 +79,7 @@ Public Class StudentTests
         Seed()
         Dim s = Form()
         Dim xls = "/tmp/xscqxt-import.xls"
+        IO.File.Delete(xls)
         Ui.Run(Sub() s.OutexcelBut.PerformClick(), "file:" & xls)
         Ui.Run(Sub() s.InExcelBut.PerformClick(), "ok", "file:" & xls, "ok", "ok")
         Assert.True(Ui.Said("Sheet1") AndAlso Ui.Said("导入的行数：0"))

@@ -9,6 +9,7 @@ Friend Module Ui
     Public Const Server As String = "127.0.0.1,1433"
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly answered As New HashSet(Of Form)
     Private uiForm As Form
     Private WithEvents answerTimer As System.Windows.Forms.Timer
 
@@ -120,7 +121,8 @@ Friend Module Ui
     Private Sub answerTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerTimer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             Dim asm As String = f.GetType().Assembly.GetName().Name
-            If Not f.Visible OrElse Not f.Modal OrElse (asm <> "System.Windows.Forms" AndAlso asm <> "Microsoft.VisualBasic") Then Continue For
+            If Not f.Visible OrElse Not f.Modal OrElse (asm <> "System.Windows.Forms" AndAlso asm <> "Microsoft.VisualBasic") OrElse
+                Not answered.Add(f) Then Continue For
             Dim a As String = "cancel"
             SyncLock answers
                 Messages.Add(TextOf(f))
@@ -130,11 +132,11 @@ Friend Module Ui
                 Dim box As Control = If(CType(AllControls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown), Control),
                                         AllControls(f).OfType(Of TextBox)().FirstOrDefault())
                 box.Text = a.Substring(5)
-                If f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() Else f.DialogResult = DialogResult.OK
+                ' Posted, so that a dialog the click opens (a file dialog's own question) is answered by a later tick.
+                If f.AcceptButton IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf f.AcceptButton.PerformClick)) Else f.DialogResult = DialogResult.OK
             Else
                 f.DialogResult = [Enum].Parse(GetType(DialogResult), a, True)
             End If
-            GC.SuppressFinalize(f)
         Next
     End Sub
 End Module

@@ -333,8 +333,12 @@ Public Class Grid
             View.Columns(c - 1).HeaderText = text
             Return
         End If
-        Dim name = View.Columns(c - 1).Name
-        Dim v As Object = If(text = "", DBNull.Value, CObj(text))
+        Store(r, View.Columns(c - 1).Name, If(text = "", DBNull.Value, CObj(text)))
+        RaiseEvent CellChange(Me, New CellChangeEventArgs(r, c))
+    End Sub
+
+    ' Writes a value to data row r; past the last one it makes a new record.
+    Private Sub Store(ByVal r As Integer, ByVal name As String, ByVal v As Object)
         If r <= Data.Count Then
             Data(r - 1).Row(name) = v
         Else
@@ -342,7 +346,6 @@ Public Class Grid
             nr(name) = v
             Data.Table.Rows.Add(nr)
         End If
-        RaiseEvent CellChange(Me, New CellChangeEventArgs(r, c))
     End Sub
 
     ' A typed value goes to its DataRow; typed into the last row, it makes a new record.
@@ -354,11 +357,9 @@ Public Class Grid
         syncing = True
         Try
             If e.RowIndex < Data.Count Then
-                Data(e.RowIndex).Row(name) = v
+                Store(e.RowIndex + 1, name, v)
             ElseIf Not IsDBNull(v) Then
-                Dim nr = Data.Table.NewRow()
-                nr(name) = v
-                Data.Table.Rows.Add(nr)
+                Store(e.RowIndex + 1, name, v)
                 View.Rows.Add()
                 If Data.Sort <> "" Then View.BeginInvoke(New MethodInvoker(AddressOf Reload))
             End If

@@ -15,6 +15,10 @@ Partial Public Class Grid
         Return CInt(cm * 100 / 2.54)
     End Function
 
+    Private Shared Function Cm(ByVal hundredths As Integer) As Double
+        Return Math.Round(hundredths * 2.54 / 100, 1)
+    End Function
+
     ' Data rows, without the row for a new record.
     Friend Function DataRows() As Integer
         Return If(Data Is Nothing, 0, Data.Count)
@@ -53,10 +57,10 @@ Partial Public Class Grid
             If dlg.ShowDialog() <> DialogResult.OK Then Return
             With dlg.PageSettings
                 PageSetup.Landscape = .Landscape
-                PageSetup.LeftMargin = Math.Round(.Margins.Left * 2.54 / 100, 1)
-                PageSetup.RightMargin = Math.Round(.Margins.Right * 2.54 / 100, 1)
-                PageSetup.TopMargin = Math.Round(.Margins.Top * 2.54 / 100, 1)
-                PageSetup.BottomMargin = Math.Round(.Margins.Bottom * 2.54 / 100, 1)
+                PageSetup.LeftMargin = Cm(.Margins.Left)
+                PageSetup.RightMargin = Cm(.Margins.Right)
+                PageSetup.TopMargin = Cm(.Margins.Top)
+                PageSetup.BottomMargin = Cm(.Margins.Bottom)
             End With
         End Using
     End Sub
@@ -64,9 +68,14 @@ Partial Public Class Grid
     Private Function TitlesHeight(ByVal page As Integer) As Single
         Dim h As Single = 0
         For Each t In ReportTitles.Items
-            If page = 0 OrElse t.AllPages Then h += Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
+            If page = 0 OrElse t.AllPages Then h += TitleHeight(t)
         Next
         Return h
+    End Function
+
+    ' A title's height in 1/100 inch: its given height in pixels, or its font's if that is taller.
+    Private Shared Function TitleHeight(ByVal t As ReportTitle) As Single
+        Return Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
     End Function
 
     ' Works out the columns, the scale that fits the table between the margins, and the pages.
@@ -131,7 +140,7 @@ Partial Public Class Grid
         Dim y As Single = Hi(PageSetup.HeaderMargin)
         For Each t In ReportTitles.Items
             If pPage > 0 AndAlso Not t.AllPages Then Continue For
-            Dim h = Math.Max(t.Height * 100.0F / 96, t.Font.GetHeight(100))
+            Dim h = TitleHeight(t)
             Dim rc = If(t.AlignTo = AlignToEnum.Margin, New RectangleF(m.Left, y, m.Width, h), New RectangleF(pLeft, y, pWidth, h))
             Dim parts = t.Text.Split("|"c)
             Using b As New SolidBrush(If(bw, Color.Black, t.Color))
@@ -249,7 +258,7 @@ Partial Public Class Grid
             Next
         Next
         For i = 0 To cols.Count - 1
-            sh.SetColumnWidth(i, Math.Min(255 * 256, If(cols(i) = 0, View.RowHeadersWidth, View.Columns(cols(i) - 1).Width) * 256 \ 7))
+            sh.SetColumnWidth(i, Math.Min(255 * 256, ColWidth(cols(i) - 1) * 256 \ 7))
         Next
         Using fs As New IO.FileStream(fileName, IO.FileMode.Create, IO.FileAccess.Write)
             wb.Write(fs)

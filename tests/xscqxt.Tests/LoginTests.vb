@@ -7,10 +7,6 @@ Public Class LoginTests
         Ui.Click(login.OK)
     End Sub
 
-    Private Shared Function Cnt(ByVal where As String) As Integer
-        Return Ui.Sql("select count(*) from usestr where " & where).Rows(0)(0)
-    End Function
-
     <Fact>
     Public Sub RegisteredUserIsPendingThenLogsInOnceApproved()
         Ui.Start()
@@ -34,13 +30,13 @@ Public Class LoginTests
         Assert.True(Ui.Said("请输入密码"))
         register("reguser", "张老师", "pass1", "pass2")
         Assert.True(Ui.Said("两次输入的密码不一样"))
-        Assert.Equal(0, Cnt("用户名='reguser'"))
+        Assert.Equal(0, Cnt("select count(*) from usestr where 用户名='reguser'"))
         register("reguser", "张老师", "pass1", "pass1")
         Assert.True(Ui.Said("提交成功"))
-        Assert.Equal(1, Cnt("用户名='reguser' and 审核='False' and 类型='班级'"))
+        Assert.Equal(1, Cnt("select count(*) from usestr where 用户名='reguser' and 审核='False' and 类型='班级'"))
         register("reguser", "李老师", "pass2", "pass2")
         Assert.True(Ui.Said("已经有第 reguser 的用户"))
-        Assert.Equal(1, Cnt("用户名='reguser'"))
+        Assert.Equal(1, Cnt("select count(*) from usestr where 用户名='reguser'"))
         Ui.Run(Sub() r.Butqs.PerformClick())
 
         ' not yet approved: refused; approved: the password chosen at registration logs in
@@ -92,7 +88,7 @@ Public Class LoginTests
         Assert.True(Ui.Said("请输入新密码"))
         change("teacher66", "newpass1", "newpass2")
         Assert.True(Ui.Said("两次输入的新密码不一样"))
-        Assert.Equal(1, Cnt("用户名='admin' and 密码='" & admpete("teacher66") & "'"))
+        Assert.Equal(1, Cnt("select count(*) from usestr where 用户名='admin' and 密码='" & admpete("teacher66") & "'"))
         Try
             change("teacher66", "newpass1", "newpass1")
             Assert.True(Ui.Said("密码修改成功"))
@@ -104,6 +100,6 @@ Public Class LoginTests
         Finally
             change("newpass1", "teacher66", "teacher66")
         End Try
-        Assert.Equal(1, Cnt("用户名='admin' and 密码='" & admpete("teacher66") & "'"))
+        Assert.Equal(1, Cnt("select count(*) from usestr where 用户名='admin' and 密码='" & admpete("teacher66") & "'"))
     End Sub
 End Class

@@ -40,7 +40,7 @@ Public Class RuleTests
         Dim n As Integer = Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery2(
             {"insert into stutable (姓名,学号,班级) values ('回滚','R001','一(1)班')", "insert into stutable (姓名) values (NULL)"}))
         Assert.Single(Ui.Messages)
-        Assert.Equal(0, CInt(Ui.Sql("select count(*) from stutable where 学号='R001'").Rows(0)(0)))
+        Assert.Equal(0, Cnt("select count(*) from stutable where 学号='R001'"))
         Assert.Equal(2, Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery2(
             {"insert into stutable (姓名,学号,班级) values ('回滚','R001','一(1)班')", "delete from stutable where 学号='R001'"})))
         Assert.Equal(-1, New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery("delete from nosuchtable", CommandType.Text))

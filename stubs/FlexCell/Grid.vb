@@ -35,6 +35,13 @@ Public Class Grid
             Next
             MyBase.OnPaint(e)
         End Sub
+
+        ' A click gives the grid the keyboard, whatever had it before (Mono leaves it with the control that
+        ' had it after a message box). The right button shows the grid's menu and begins no edit.
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            If Not ContainsFocus Then Focus()
+            If e.Button <> MouseButtons.Right Then MyBase.OnMouseDown(e)
+        End Sub
     End Class
 
     Friend WithEvents View As New GridView
@@ -333,6 +340,7 @@ Public Class Grid
             View.Columns(c - 1).HeaderText = text
             Return
         End If
+        View.EndEdit() ' an edit ended later would write its old text over this value
         Store(r, View.Columns(c - 1).Name, If(text = "", DBNull.Value, CObj(text)))
         RaiseEvent CellChange(Me, New CellChangeEventArgs(r, c))
     End Sub

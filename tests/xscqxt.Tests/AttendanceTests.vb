@@ -44,6 +44,31 @@ Public Class AttendanceTests
         Assert.True(k.IsDisposed)
     End Sub
 
+    ' With the mouse: a click on a student's cell of the open column, then the right button on it begins no
+    ' edit, and the mark picked from the menu is the one 保存 stores; an edit begun by a second click on the
+    ' cell does not undo the mark picked after it either.
+    <Fact>
+    Public Sub MarkPickedAfterRightClickIsSaved()
+        Ui.LogIn()
+        Seed()
+        Sheet(1)
+        Dim k = OpenKq("一(1)班", 1)
+        Dim mark = Sub(xh As String, clicks As Integer, item As ToolStripItem)
+                       Dim r = RowOf(k.Grid1, 3, xh)
+                       For i = 1 To clicks : CellClick(k.Grid1, r, KqCol(k, "1")) : Next
+                       Assert.Equal(clicks > 1, View(k.Grid1).IsCurrentCellInEditMode)
+                       CellClick(k.Grid1, r, KqCol(k, "1"), True)
+                       Assert.Equal(clicks > 1, View(k.Grid1).IsCurrentCellInEditMode)
+                       item.PerformClick()
+                   End Sub
+        Ui.Run(Sub()
+                   mark("S002", 1, k.Mengk)
+                   mark("S003", 2, k.Mencd)
+                   k.Butsave.PerformClick()
+               End Sub, "ok")
+        Assert.Equal("S001,;S002," & lxfh(4) & ";S003," & lxfh(0), Marks("1"))
+    End Sub
+
     ' Marking refuses a sheet with no period chosen, and a column other than the chosen period's; each
     ' of the five marks writes its sign; choosing another period closes the one chosen before.
     <Fact>

@@ -61,6 +61,35 @@ Friend Module JobSteps
         For Each r In rs : v(c - 1, r - 1).Selected = True : Next
     End Sub
 
+    ' A click of the left or right button as the display sends it: the button's down and up messages to the
+    ' control's window procedure, at a point of the control (by default its middle).
+    Public Sub MouseClick(ByVal c As Control, Optional ByVal p As Point? = Nothing, Optional ByVal right As Boolean = False)
+        Dim at = p.GetValueOrDefault(New Point(c.Width \ 2, c.Height \ 2))
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each msg In If(right, {&H204, &H205}, {&H201, &H202})
+            wndProc.Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(If(right, 2, 1)), New IntPtr(at.Y << 16 Or at.X))})
+        Next
+    End Sub
+
+    ' Texts typed on the display's keyboard (xdotool), each followed by Tab, as into the cells of a row.
+    Public Sub TypeCells(ByVal ParamArray texts As String())
+        For Each t In texts
+            For Each args In {"type --delay 20 " & t, "key Tab"}
+                Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
+                    p.WaitForExit()
+                End Using
+            Next
+        Next
+        Threading.Thread.Sleep(300)
+        Ui.Run(Sub() Application.DoEvents())
+    End Sub
+
+    ' A click on the middle of a grid cell.
+    Public Sub CellClick(ByVal g As FlexCell.Grid, ByVal r As Integer, ByVal c As Integer, Optional ByVal right As Boolean = False)
+        Dim b = View(g).GetCellDisplayRectangle(c - 1, r - 1, False)
+        MouseClick(View(g), New Point(b.X + b.Width \ 2, b.Y + b.Height \ 2), right)
+    End Sub
+
     ' Closes what a previous test may have left open: the open instances of the program's child forms.
     Public Sub CloseForms()
         Ui.Run(Sub()

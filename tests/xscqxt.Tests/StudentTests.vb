@@ -50,6 +50,23 @@ Public Class StudentTests
         Assert.True(s.IsDisposed)
     End Sub
 
+    ' With the mouse and keys: after 新增's message, and after 保存's, a click on the last row's 姓名 cell gives
+    ' the grid the keyboard, and the student typed there is saved.
+    <Fact>
+    Public Sub StudentTypedAfterMessageIsSaved()
+        Ui.LogIn()
+        Seed()
+        Dim s = Form()
+        Ui.Run(Sub() MouseClick(s.Button1), "ok")
+        For Each xh In {"S004", "S005"}
+            Ui.Run(Sub() CellClick(s.Gridxj, s.Gridxj.Rows - 1, 2))
+            TypeCells("Sun" & xh, xh)
+            Ui.Run(Sub() MouseClick(s.Button17), "ok")
+        Next
+        Assert.Equal("SunS004,S004;SunS005,S005", Rows("SELECT 姓名,学号 FROM stutable WHERE 学号 IN ('S004','S005') ORDER BY 学号"))
+        Ui.Run(Sub() s.Button4.PerformClick())
+    End Sub
+
     ' upset: a key that is taken makes SQL Server's error 2627; the save is refused with its message.
     ' The identity's next value is taken first by a row inserted with that ID.
     <Fact>

@@ -152,7 +152,6 @@ Public Class Selection
     Public Sub PasteData()
         Dim text = Clipboard.GetText()
         If FirstRow = 0 OrElse text = "" Then Return
-        g.View.EndEdit()
         Dim lines = text.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).TrimEnd(ChrW(10)).Split(ChrW(10))
         For i = 0 To lines.Length - 1
             Dim c = FirstCol

@@ -155,6 +155,8 @@ Public Class UserForm
         ' Commits a cell still being edited so that upset writes it.
         Griduse.EndCurrentEdit()
         sbuseman.upset()
+        ' After a failed save (the tables are not cleared) the edits stay in the grid.
+        If sbuseman.ds.Tables.Count > 0 Then Exit Sub
         opuse()
     End Sub
 

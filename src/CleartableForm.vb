@@ -14,7 +14,7 @@ Public Class CleartableForm
         Try
             Dim mysqldb As New SqlDatabase(myCnn, "kqtable")
             mynum = mysqldb.ExecuteNonQuery2(mstrs)
-            ' 出错时 ExecuteNonQuery2 已显示信息并回滚，但返回值仍含回滚前的行数，所以再查一次是否已清空。
+            ' 出错时 ExecuteNonQuery2 已显示信息、回滚并返回 -1；这里再查一次是否已清空。
             If mysqldb.ExeScalar("SELECT COUNT(*) FROM kqtable") + mysqldb.ExeScalar("SELECT COUNT(*) FROM stutable") > 0 Then
                 MsgBox("清除失败，数据没有删除！")
             Else

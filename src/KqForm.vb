@@ -120,7 +120,7 @@ Public Class KqForm
             Me.TextBox1.Text = Me.Combj.Text & "第" & Me.Comzc.Text & " " & Comxq.Text + "考核表"
             Me.Labers.Text = "共 " & sbkq.ds.Tables(tbxj).Rows.Count & " 人"
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -158,11 +158,14 @@ Public Class KqForm
         Me.Grid1.EndCurrentEdit()
         Try
             sbkq.upset()
+            ' upset clears the tables only after a successful save. After a failed one the marks
+            ' stay in the grid and cangcell stays set.
+            If sbkq.ds.Tables.Count > 0 Then Return
             cangcell = False
-            ' Reloads after a save so the grid shows the stored data. If the save throws, cangcell
-            ' stays set.
+            ' Reloads after a save so the grid shows the stored data.
             star()
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return
         End Try
 
@@ -243,11 +246,13 @@ Public Class KqForm
     Private Sub Combjc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combjc.SelectedIndexChanged
         ' A column matches when its header's last character equals the selected period text, so
         ' only single-character period names can match. On a match, edcol becomes that column and
-        ' the loop stops. If nothing matches, edcol ends as -1. A column opened before is locked again first.
+        ' the loop stops. If nothing matches, edcol ends as -1. A column opened before is locked again
+        ' and loses its highlight first.
         Dim cl As String = ""
         For i As Integer = 1 To Me.Grid1.Cols - 1
             Me.Grid1.Column(i).Locked = True
         Next
+        Me.Grid1.Range(1, 1, Me.Grid1.Rows - 1, Me.Grid1.Cols - 1).BackColor = Color.Empty
         For i As Integer = 1 To Me.Grid1.Cols - 1
             cl = Me.Grid1.Cell(0, i).Text
             cl = cl.Substring(cl.Length - 1)

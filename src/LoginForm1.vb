@@ -52,9 +52,11 @@ Public Class LoginForm1
                     End Using
                 End Using
             End Using
+        Catch ex As SqlException
+            ' A failed connection or query is shown as it is, not as a wrong password.
+            MsgBox("与服务器连接失败，请在登录窗口/更多/服务器下，配置与服务器的连接" & hcf & ex.Message)
         Catch ex As Exception
-            ' Any exception in the Try ends here, including a failed connection, and gets the same
-            ' message.
+            ' Any other exception in the Try ends here and gets the same message.
             MessageBox.Show("没有此用户或密码不正确，请重新输入密码", "提示信息", MessageBoxButtons.OK)
             PasswordTextBox.Text = ""
             PasswordTextBox.Focus()

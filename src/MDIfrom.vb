@@ -171,11 +171,13 @@ Public Class MDIfrom
             readnjbj()
 
             xtsz()
-            ' February to July is the second term of the school year that began the previous year.
-            ' For example, March 2016 gives "2015-2016(2)" and September 2016 gives
-            ' "2016-2017(1)".
+            ' February to July is the second term of the school year that began the previous year;
+            ' January still belongs to the first term of that year. For example, March 2016 gives
+            ' "2015-2016(2)", January 2016 "2015-2016(1)" and September 2016 "2016-2017(1)".
             If nowdate.Month > 1 And nowdate.Month < 8 Then
                 nowxnd = (nowdate.Year - 1).ToString + "-" + nowdate.Year.ToString + "(2)"
+            ElseIf nowdate.Month = 1 Then
+                nowxnd = (nowdate.Year - 1).ToString + "-" + nowdate.Year.ToString + "(1)"
             Else
                 nowxnd = nowdate.Year.ToString + "-" + (nowdate.Year + 1).ToString + "(1)"
             End If

@@ -114,7 +114,7 @@ Module Module1
         ByVal sSheetName As String,
         ByVal sExcelPath As String, ByVal selstr As String) As DataTable
         Dim kzmlen As Int32 = sExcelPath.Length - (sExcelPath.LastIndexOf(".") + 1)
-        Dim kzm As String = sExcelPath.Substring(sExcelPath.LastIndexOf(".") + 1, kzmlen)
+        Dim kzm As String = sExcelPath.Substring(sExcelPath.LastIndexOf(".") + 1, kzmlen).ToLower
         Dim sConStr As String
         If kzm = "xls" Then sConStr = "Provider=Microsoft.Jet.OleDb.4.0;data source=" + sExcelPath + ";Extended Properties='Excel 8.0; HDR=YES; IMEX=1'"
         If kzm = "xlsx" Then sConStr = "Provider=Microsoft.Ace.OleDb.12.0;data source=" + sExcelPath + ";Extended Properties='Excel 12.0; HDR=YES; IMEX=1'"
@@ -122,14 +122,16 @@ Module Module1
         sCmdText = String.Format(sCmdText, sSheetName)
 
         Try
-            Dim objConn As New System.Data.OleDb.OleDbConnection(sConStr)
-            objConn.Open()
-            Dim ds As New DataSet
-            Dim oda As New System.Data.OleDb.OleDbDataAdapter(sCmdText, objConn)
-            oda.Fill(ds, sSheetName)
-            objConn.Close()
-            Return ds.Tables(0)
+            Using objConn As New System.Data.OleDb.OleDbConnection(sConStr)
+                objConn.Open()
+                Dim ds As New DataSet
+                Dim oda As New System.Data.OleDb.OleDbDataAdapter(sCmdText, objConn)
+                oda.Fill(ds, sSheetName)
+                objConn.Close()
+                Return ds.Tables(0)
+            End Using
         Catch ex As Exception
+            Throw '由调用者显示错误
         End Try
     End Function
     Public Sub geratetable(ByVal ta As String, ByVal fe() As String) '用于创建数据表的函数。第一个参数表名，第二个参数是所有的需要创建字段的集合 ('sysusetable','xm1 nvarchar(200),xm2  nvarchar(200)')
@@ -161,10 +163,12 @@ Module Module1
     Public Sub readnjbj() '用于读取年级和班级,bjarry 和njarry是系统保留的，程序中不要去动。
         Dim blll As Integer
         Dim nl As Int32
+        Dim njda As SqlDataReader = Nothing
+        Dim bjda As SqlDataReader = Nothing
         Try
             Dim sqld As New SqlDataProvider.SqlDatabase(myCnn, "classtable")
-            Dim njda As SqlDataReader = sqld.ExecuteReader("SELECT DISTINCT 年级 FROM stutable") '得到数据集
-            Dim bjda As SqlDataReader = sqld.ExecuteReader("SELECT 班级 FROM stutable ORDER BY LEN(班级),班级 asc") '得到数据集
+            njda = sqld.ExecuteReader("SELECT DISTINCT 年级 FROM stutable") '得到数据集
+            bjda = sqld.ExecuteReader("SELECT 班级 FROM stutable ORDER BY LEN(班级),班级 asc") '得到数据集
             blll = 0   '用于记录年级的数量
             nl = 0
             njarry.Clear() '必须在读取前把数组清空
@@ -188,6 +192,8 @@ Module Module1
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
+            If njda IsNot Nothing Then njda.Close()
+            If bjda IsNot Nothing Then bjda.Close()
         End Try
     End Sub
     Public Function getnow() As Date '求得当前时间
@@ -211,7 +217,7 @@ here:
         Dim n As Integer = 0 '天数
         Dim k As Integer = 0 '周数
         n = t.DayOfYear
-        k = Val(n) / 7
+        k = Int(Val(n) / 7)
         k = Int(k) + 1
         Return k
     End Function
@@ -249,10 +255,11 @@ here:
         End Try
     End Function
     Public Sub xtsz() '用于读取系统中sztable表中的一些参数
+        Dim aschool As SqlDataReader = Nothing
         Try
             Dim dsrr As SqlDataProvider.SqlDatabase
             dsrr = New SqlDataProvider.SqlDatabase(myCnn, "sztable")
-            Dim aschool As SqlDataReader = dsrr.ExecuteReader("SELECT *  FROM sztable") '这个地方的sztable是表名，不是数据库名称。
+            aschool = dsrr.ExecuteReader("SELECT *  FROM sztable") '这个地方的sztable是表名，不是数据库名称。
             ' 根据具体的id号的数据集，获得具体的数值 
             mysz.scho = ""
             mysz.zc = 1
@@ -262,6 +269,8 @@ here:
             End While
             aschool.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
+            If aschool IsNot Nothing Then aschool.Close()
         End Try
     End Sub
     Public Sub biprint() '标题打印

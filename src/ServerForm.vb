@@ -58,6 +58,7 @@ Public Class ServerForm
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If netace = False Then
             MsgBox("测试连接成功后，再保存！")
+            Exit Sub
         End If
         savsver()
     End Sub
@@ -153,6 +154,7 @@ Public Class ServerForm
             mysql1.ExecuteNonQuery0(mstrConnection)
             MsgBox("数据库已创建。")
         Catch Ex As Exception
+            MsgBox(Ex.Message)
         Finally
 
         End Try
@@ -353,7 +355,7 @@ Public Class ServerForm
             MsgBox(ex.Message)
         Finally
 
-            sw.Close()
+            If Not sw Is Nothing Then sw.Close()
         End Try
 
     End Sub

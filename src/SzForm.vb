@@ -29,6 +29,7 @@ Public Class SzForm
             Loop
             da.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
@@ -133,7 +134,7 @@ Public Class SzForm
                 MsgBox("删除成功 " & mynum & " 人")
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ' 连接字符串加密
@@ -166,6 +167,7 @@ Public Class SzForm
             MsgBox("生成字符连接文件成功！" & hcf & hcf & tempfile)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -269,6 +271,7 @@ Public Class SzForm
             Loop
             If myid > 0 Then Return True Else Return False
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Function
     Public Function getfename(ByVal s As String) As String

@@ -38,6 +38,7 @@ Public Class LlForm
             data = Nothing
             If Comzc.Items.Count > 0 Then : Comzc.SelectedIndex = 0 : End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         Comxq.Items.Clear()

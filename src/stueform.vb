@@ -43,7 +43,6 @@ Public Class stueform
         myopenexcel.Filter = "Excel files (*.xls)|*.xls|Excel files (*.xlsx)|*.xlsx|All files (*.*)|*.*"
         myopenexcel.FilterIndex = 1
         myopenexcel.RestoreDirectory = True
-        Gridxj.AutoRedraw = False
         If True Then
             biaoname = ""
             grsb = ""
@@ -82,6 +81,7 @@ Public Class stueform
                 If myopenexcel.ShowDialog() = DialogResult.OK Then
                     Dim excelflename As String = myopenexcel.FileName
                     If excelflename = "" Then Exit Sub
+                    Gridxj.AutoRedraw = False
                     Dim ex2 As DataTable
                     ' The sheet must be named Sheet1; dcbz passes the grid's column names to the
                     ' reader.
@@ -246,7 +246,7 @@ Public Class stueform
             Gridxj.AutoRedraw = True
             Gridxj.Refresh()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -260,6 +260,9 @@ Public Class stueform
         ' This commits the cell still being edited so its value is included in the save.
         Gridxj.EndCurrentEdit()
         sbxj.upset()
+        ' upset clears the tables only after a successful save; after a failed one the typed rows
+        ' stay in the grid, to be mended and saved again.
+        If sbxj.ds.Tables.Count > 0 Then Exit Sub
         ' Reloading from the database shows the saved state and refreshes the head count.
         star()
 

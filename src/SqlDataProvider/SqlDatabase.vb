@@ -79,7 +79,7 @@ Public NotInheritable Class SqlDatabase
         Dim conn As New SqlConnection(_connectionString)
 
         conn.Open()
-        ' A SqlException here is swallowed, leaving ds unchanged.
+        ' A SqlException here is shown, and ds is left unchanged.
         Try
             da = New SqlClient.SqlDataAdapter(sqlstr, conn)
 
@@ -88,7 +88,7 @@ Public NotInheritable Class SqlDatabase
             da.Fill(ds, tablename)
 
         Catch ex As SqlException
-
+            MsgBox(ex.Message)
         Finally
 
             conn.Close()
@@ -104,12 +104,13 @@ Public NotInheritable Class SqlDatabase
         Dim conn As New SqlConnection(_connectionString)
 
         conn.Open()
+        Try
+            da = New SqlClient.SqlDataAdapter(sqlstr, conn)
 
-        da = New SqlClient.SqlDataAdapter(sqlstr, conn)
-
-        da.Fill(ds, tablename)
-
-        conn.Close()
+            da.Fill(ds, tablename)
+        Finally
+            conn.Close()
+        End Try
 
 
     End Sub
@@ -365,6 +366,9 @@ Public NotInheritable Class SqlDatabase
 
 
             tran.Commit()
+            ' The result is the sum of the row counts of both statements; it stays -1 when they
+            ' were rolled back.
+            reValue = reValue1 + reValue2
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -380,8 +384,6 @@ Public NotInheritable Class SqlDatabase
             If Not tran Is Nothing Then tran.Dispose()
 
         End Try
-        ' The result is the sum of the row counts of both statements.
-        reValue = reValue1 + reValue2
 
         Return reValue
 
@@ -425,9 +427,10 @@ Public NotInheritable Class SqlDatabase
             tran.Commit()
 
         Catch ex As Exception
-            ' Any failed statement rolls back all the earlier ones.
+            ' Any failed statement rolls back all the earlier ones, and -1 is returned.
             MsgBox(ex.Message)
             If Not tran Is Nothing Then tran.Rollback()
+            reValue = -1
 
 
         Finally
@@ -562,11 +565,12 @@ Public NotInheritable Class SqlDatabase
 
             com = New SqlCommand(cmdstr, conn)
 
-            ' An empty result gives Nothing, which converts to 0; DBNull or an error also ends in
-            ' 0, so 0 cannot tell "no value" from a real zero.
+            ' An empty result gives Nothing, which converts to 0; DBNull or an error is shown and
+            ' also ends in 0.
             returnValue = CType(com.ExecuteScalar, Integer)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         Finally
 
@@ -653,11 +657,12 @@ Public NotInheritable Class SqlDatabase
             conn.Open()
 
             ' CloseConnection ties the connection to the reader; the caller must close the reader
-            ' to release it. On failure Nothing is returned.
+            ' to release it. On failure the connection is closed and Nothing is returned.
             reader = com.ExecuteReader(CommandBehavior.CloseConnection)
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            If Not conn Is Nothing Then conn.Close()
 
         End Try
 
@@ -693,7 +698,8 @@ Public NotInheritable Class SqlDatabase
             returnValue = CInt(com.Parameters(0).Value)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            If Not conn Is Nothing Then conn.Close()
         End Try
 
         Return reader
@@ -709,8 +715,8 @@ Public NotInheritable Class SqlDatabase
 
         Dim sqlda As SqlDataAdapter = Nothing
 
-        ' The result is never Nothing: on failure an empty DataSet comes back. Fill opens and
-        ' closes the connection itself.
+        ' The result is never Nothing: on failure the error is shown and an empty DataSet comes
+        ' back. Fill opens and closes the connection itself.
         Dim res As New DataSet
 
         Try
@@ -728,6 +734,7 @@ Public NotInheritable Class SqlDatabase
             sqlda.Fill(res)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         Finally
 
@@ -777,6 +784,8 @@ Public NotInheritable Class SqlDatabase
             res = sqlda.Update(ds, srcTable)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+            res = -1
 
         Finally
 
@@ -794,7 +803,7 @@ Public NotInheritable Class SqlDatabase
 
         End Try
 
-        ' The number of rows changed, or 0 if the update failed.
+        ' The number of rows changed, or -1 if the update failed.
         Return res
 
     End Function
@@ -845,6 +854,8 @@ Public NotInheritable Class SqlDatabase
 
                 com.CommandType = CommandType.Text
 
+                ' The same parameters serve every batch, so the previous batch's are taken off first.
+                com.Parameters.Clear()
                 AssignParameters(com, parameters)
 
                 ' Batches run without a transaction, so a failure stops the script with earlier
@@ -854,6 +865,7 @@ Public NotInheritable Class SqlDatabase
             End While
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         Finally
 

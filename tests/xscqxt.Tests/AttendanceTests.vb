@@ -94,6 +94,7 @@ Public Class AttendanceTests
                    k.Combjc.SelectedItem = "1"
                    Assert.False(k.Grid1.Column(KqCol(k, "1")).Locked)
                    Assert.True(k.Grid1.Column(KqCol(k, "7")).Locked, "the column of the period chosen before stays open")
+                   Assert.NotEqual(Color.Beige, View(k.Grid1)(KqCol(k, "7") - 1, 0).Style.BackColor)
                End Sub)
     End Sub
 
@@ -121,6 +122,51 @@ Public Class AttendanceTests
                    Assert.True(k.IsDisposed)
                End Sub, "yes")
         Assert.Equal("S001,O;S002,;S003,", Marks("1"))
+    End Sub
+
+    ' A save that fails says so and keeps the marks, and closing still asks: a text too long for its
+    ' column, then the sheet's rows deleted meanwhile.
+    <Fact>
+    Public Sub FailedSaveSaysSoAndKeepsMarks()
+        Ui.LogIn()
+        Seed()
+        Sheet(1)
+        Dim k = OpenKq("一(1)班", 1)
+        Ui.Run(Sub()
+                   Mark(k, "1", k.Mengk, 2)
+                   k.Grid1.Cell(1, KqCol(k, "1")).Text = "迟到迟到迟到迟到迟到迟"
+                   k.Butsave.PerformClick()
+                   Assert.Equal(lxfh(4), k.Grid1.Cell(2, KqCol(k, "1")).Text)
+                   k.Grid1.Cell(1, KqCol(k, "1")).Text = lxfh(0)
+               End Sub, "ok")
+        Assert.True(Ui.Said("保存失败"))
+        Ui.Exec("DELETE FROM kqtable")
+        Ui.Run(Sub()
+                   k.Butsave.PerformClick()
+                   k.Butcolse.PerformClick()
+               End Sub, "ok", "yes")
+        Assert.Equal(2, Ui.Messages.Count)
+        Assert.True(Ui.Said("考勤未保存"))
+    End Sub
+
+    ' On a day that the sheet has no columns for, the failed query is shown rather than an empty sheet.
+    <Fact>
+    Public Sub SheetOfADayWithoutColumnsSaysWhy()
+        Ui.LogIn()
+        Seed()
+        Sheet(1)
+        CloseForms()
+        Dim keep = nowxq
+        Try
+            Ui.Run(Sub()
+                       nowxq = "星期六"
+                       Ui.Forms.MDIfrom.KqMItem.PerformClick()
+                   End Sub, "ok", "ok")
+            Assert.True(Ui.Said("六早"))
+        Finally
+            nowxq = keep
+            CloseForms()
+        End Try
     End Sub
 
     ' 考勤浏览: the class and week chosen, the checked weekdays' ten columns each.

@@ -15,7 +15,7 @@ Public Class RuleTests
     Public Sub TermFollowsTheMonthAndWeekFollowsTheStoredOffset()
         Ui.LogIn()
         Dim d As Date = nowdate
-        Dim term As String = If(d.Month > 1 And d.Month < 8, (d.Year - 1) & "-" & d.Year & "(2)", d.Year & "-" & (d.Year + 1) & "(1)")
+        Dim term As String = If(d.Month > 1 And d.Month < 8, (d.Year - 1) & "-" & d.Year & "(2)", If(d.Month = 1, d.Year - 1, d.Year) & "-" & If(d.Month = 1, d.Year, d.Year + 1) & "(1)")
         Assert.Equal(term, nowxnd)
         Dim keep As sz = mysz
         Try
@@ -30,6 +30,7 @@ Public Class RuleTests
             mysz = keep
         End Try
         Assert.Equal(1, weekofyear(#1/3/2026#))
+        Assert.Equal(1, weekofyear(#1/6/2026#))
         Assert.Equal(2, weekofyear(#1/7/2026#))
     End Sub
 
@@ -40,10 +41,33 @@ Public Class RuleTests
         Dim n As Integer = Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery2(
             {"insert into stutable (姓名,学号,班级) values ('回滚','R001','一(1)班')", "insert into stutable (姓名) values (NULL)"}))
         Assert.Single(Ui.Messages)
+        Assert.Equal(-1, n)
+        Assert.Equal(-1, Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery1(
+            "insert into stutable (姓名,学号,班级) values ('回滚','R001','一(1)班')", "insert into stutable (姓名) values (NULL)"), "ok"))
         Assert.Equal(0, Cnt("select count(*) from stutable where 学号='R001'"))
         Assert.Equal(2, Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery2(
             {"insert into stutable (姓名,学号,班级) values ('回滚','R001','一(1)班')", "delete from stutable where 学号='R001'"})))
         Assert.Equal(-1, New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteNonQuery("delete from nosuchtable", CommandType.Text))
+    End Sub
+
+    ' A script's GO-separated batches all run, each with the given parameters; a missing script, or a
+    ' stored procedure's reader that fails, says so.
+    <Fact>
+    Public Sub ScriptBatchesAllRunAndFailuresAreShown()
+        Ui.Start()
+        Ui.Exec("delete from stutable where 班级='脚本班'")
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "xscqxt-script.sql")
+        IO.File.WriteAllText(file, "insert into stutable (姓名,学号,班级) values (@n,'P001','脚本班')" & vbLf & " go " & vbLf &
+                                   "insert into stutable (姓名,学号,班级) values (@n,'P002','脚本班')" & vbLf)
+        Ui.Run(Sub() Call New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteScript(file, {New SqlClient.SqlParameter("@n", "脚本")}))
+        Assert.Equal("P001,脚本;P002,脚本", Rows("select 学号,姓名 from stutable where 班级='脚本班' order by 学号"))
+        Ui.Exec("delete from stutable where 班级='脚本班'")
+        IO.File.Delete(file)
+        Ui.Run(Sub() Call New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteScript(file), "ok")
+        Assert.True(Ui.Said("xscqxt-script.sql"))
+        Dim rv As Integer
+        Assert.Null(Ui.Run(Function() New SqlDataProvider.SqlDatabase(myCnn, "t").ExecuteReader("nosuchproc", rv), "ok"))
+        Assert.Single(Ui.Messages)
     End Sub
 
     <Fact>

@@ -88,6 +88,24 @@ Public Class StudentTests
         Ui.Run(Sub() s.Button4.PerformClick())
     End Sub
 
+    ' A save that fails keeps what was typed in the grid, for the user to mend and save again.
+    <Fact>
+    Public Sub FailedSaveKeepsTypedStudent()
+        Ui.LogIn()
+        Seed()
+        Dim s = Form()
+        Ui.Run(Sub()
+                   Type(s, "孙七", Nothing, "一(1)班")
+                   s.Button17.PerformClick()
+                   Assert.Equal(RowOf(s.Gridxj, 2, "孙七"), s.Gridxj.Rows - 2)
+                   View(s.Gridxj)(2, s.Gridxj.Rows - 3).Value = "S004"
+                   s.Button17.PerformClick()
+                   s.Button4.PerformClick()
+               End Sub, "ok", "ok")
+        Assert.True(Ui.Said("保存失败") AndAlso Ui.Said("保存成功"))
+        Assert.Equal("孙七,一(1)班", Rows("SELECT 姓名,班级 FROM stutable WHERE 学号='S004'"))
+    End Sub
+
     ' 从Excel导入 reads the sheet through OleDb, which Mono does not implement: the reader fails, the
     ' error is shown and nothing is imported.
     <Fact>
@@ -98,6 +116,10 @@ Public Class StudentTests
         Dim xls = "/tmp/xscqxt-import.xls"
         IO.File.Delete(xls)
         Ui.Run(Sub() s.OutexcelBut.PerformClick(), "file:" & xls)
+        Ui.Run(Sub()
+                   s.InExcelBut.PerformClick()
+                   Assert.True(s.Gridxj.AutoRedraw, "the grid stays without redraw after the notice is cancelled")
+               End Sub, "cancel")
         Ui.Run(Sub() s.InExcelBut.PerformClick(), "ok", "file:" & xls, "ok", "ok")
         Assert.True(Ui.Said("Sheet1") AndAlso Ui.Said("导入的行数：0"))
         GC.Collect()

@@ -264,7 +264,7 @@ here:
             mysz.scho = ""
             mysz.zc = 1
             While aschool.Read
-                If aschool(1) = "学校名" Then mysz.scho = aschool(3)
+                If aschool(1) = "学校名" Then mysz.scho = aschool(3).ToString
                 If aschool(1) = "周次" Then mysz.zc = weekofyear(nowdate) - aschool(8)
             End While
             aschool.Close()

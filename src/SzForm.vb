@@ -10,12 +10,12 @@ Public Class SzForm
     Private Sub SzForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             GroupBox1.Text = "设置年度 学期 周次 [" & nowdate & nowxq & "]"
+            If nowxnd = "" Then nowxnd = nowxnd1
             Label2.Text = "当前学年度： " & nowxnd
             Numweeks.Value = mysz.zc
             TextBox1.Text = mysz.scho
 
             Textxq.Text = nowxnd
-            If nowxnd = "" Then nowxnd = nowxnd1
             Texsc.Text = mysz.zc + 1
 
             Dim mydata As SqlDatabase

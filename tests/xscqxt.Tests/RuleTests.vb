@@ -25,6 +25,11 @@ Public Class RuleTests
             Ui.Run(Sub() xtsz())
             Assert.Equal(7, mysz.zc)
             Assert.Equal("第一中学", mysz.scho)
+            ' a 学校名 row without a name yet, as 注册 writes it, reads as no name, and the week after it is read
+            Ui.Exec("delete from sztable where xm1 in ('周次','学校名')", "insert into sztable (xm1) values ('学校名')",
+                    "insert into sztable (xm1,su1) values ('周次'," & (weekofyear(nowdate) - 5) & ")")
+            Ui.Run(Sub() xtsz())
+            Assert.Equal({"", "5"}, {mysz.scho, CStr(mysz.zc)})
         Finally
             Ui.Exec("delete from sztable where xm1 in ('周次','学校名')")
             mysz = keep

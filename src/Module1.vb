@@ -246,8 +246,9 @@ here:
         Dim zhens As Integer = 0
         Try  '向数据库中写入
             Dim sqld1 As SqlDataProvider.SqlDatabase = New SqlDataProvider.SqlDatabase(myCnn, "sbstud")
-            nums = sqld1.ExecuteNonQuery0(com) '只是做了写处理没有做处理结果判定
+            nums = sqld1.ExecuteNonQuery0(com) '出错时ExecuteNonQuery0已显示信息并返回-1
             sqld1 = Nothing
+            If nums < 0 Then Return False
             MsgBox("设置成功！", vbOKOnly)
             Return True
         Catch ex As Exception

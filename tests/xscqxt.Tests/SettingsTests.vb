@@ -42,6 +42,13 @@ Public Class SettingsTests
             Assert.Equal(2, Cnt("SELECT COUNT(*) FROM sztable WHERE xm1 IN ('学校名','周次')"))
             Assert.Equal("S001,一(1)班,7;S002,一(1)班,7;S003,一(1)班,7;S101,二(1)班,7",
                          Rows("SELECT 学号,班级,周次 FROM kqtable WHERE 学期='" & nowxnd & "' ORDER BY 学号"))
+            ' a name too long for its column is refused, not reported as set
+            Ui.Run(Sub()
+                       z.TextBox1.Text = New String("中"c, 51)
+                       z.Butschool.PerformClick()
+                       Assert.Equal("实验中学", mysz.scho)
+                   End Sub, "ok")
+            Assert.False(Ui.Said("设置成功"))
             Ui.Run(Sub() z.Butclos.PerformClick())
             Assert.True(z.IsDisposed)
         Finally

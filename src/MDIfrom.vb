@@ -206,7 +206,7 @@ Public Class MDIfrom
 
     End Sub
 
-    Private Sub stuinfmenu_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles stuinfmenu.Click
+    Private Sub stuinfmenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles stuinfmenu.Click
         stueform.MdiParent = Me
         stueform.Show()
     End Sub
@@ -318,7 +318,7 @@ Public Class MDIfrom
         KqtjMItem_Click(sender, e)
     End Sub
 
-    Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZcMeItem.Click
+    Private Sub ZcMeItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZcMeItem.Click
 
         ZcForm.MdiParent = Me
         ZcForm.Show()

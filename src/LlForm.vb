@@ -57,16 +57,15 @@ Public Class LlForm
         Dim col As String = ""
         Dim ctitle As String = ""
         Dim wzz As String = Comxq.Text.Substring(Comxq.Text.Length - 1)
-        Dim zz() As String = {"早", "1", "2", "3", "4", "5", "6", "7", "一", "二"}
         ' With no day checked, col stays empty and only the base columns are read.
         For i = 0 To Chexq.CheckedItems.Count - 1
             wzz = Chexq.CheckedItems(i).ToString
             ctitle = ctitle & wzz & " "
-            ' The last character of the day name plus each zz entry gives a column name. For
+            ' The last character of the day name plus each jc entry gives a column name. For
             ' example, "星期一" gives 一早, 一1 … 一7, 一一, 一二, which is ten columns per day.
             wzz = wzz.Substring(wzz.Length - 1)
-            For j = zz.GetLowerBound(0) To zz.GetUpperBound(0)
-                col = col & "," & wzz & zz(j)
+            For j = jc.GetLowerBound(0) To jc.GetUpperBound(0)
+                col = col & "," & wzz & jc(j)
             Next
         Next
         Dim w() As Integer = {20, 50, 60, 30, 60, 60, 60, 80}
@@ -106,14 +105,14 @@ Public Class LlForm
 
 
     Private Sub Cheall_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cheall.CheckedChanged
-        Dim uncheck As CheckState
+        Dim checks As CheckState
         If Cheall.Checked Then
-            uncheck = CheckState.Checked
+            checks = CheckState.Checked
         Else
-            uncheck = CheckState.Unchecked
+            checks = CheckState.Unchecked
         End If
         For i = 0 To Chexq.Items.Count - 1
-            Chexq.SetItemCheckState(i, uncheck)
+            Chexq.SetItemCheckState(i, checks)
         Next
     End Sub
 

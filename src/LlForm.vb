@@ -68,7 +68,6 @@ Public Class LlForm
                 col = col & "," & wzz & jc(j)
             Next
         Next
-        Dim w() As Integer = {20, 50, 60, 30, 60, 60, 60, 80}
         Dim iw As Integer = 0
         Dim lsdata As New SqlDataProvider.SqlDatabase(myCnn, tbxj)
         ' Each checked weekday adds its slot columns to the select list. The week is passed

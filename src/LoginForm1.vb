@@ -10,7 +10,6 @@ Public Class LoginForm1
         Dim myusnam As String = UsernameTextBox.Text.Trim
         Dim mypword As String = PasswordTextBox.Text.Trim
         Dim sql As String
-        Dim mybj As String = "'"
         If myusnam = "" Or mypword = "" Then
             MsgBox("请输入用户名或密码！")
             GoTo nomyoptions

@@ -75,7 +75,6 @@ Module Module1
         Dim ncode As String = ""
         Dim fstrr As String = ""
         Dim fzifu As String = ""
-        Dim fstr As String = ""
         Dim indexstr As Integer = -1
         If nstr = "" Then Return Nothing
         For i% = 0 To nstr.Length - 1
@@ -95,7 +94,6 @@ Module Module1
         Dim ncode As String = ""
         Dim fstrr As String = ""
         Dim fzifu As String = ""
-        Dim fstr As String = ""
         Dim indexstr As Integer = -1
         If nstr = "" Then Return Nothing
         For i% = 0 To nstr.Length - 1
@@ -135,8 +133,6 @@ Module Module1
         End Try
     End Function
     Public Sub geratetable(ByVal ta As String, ByVal fe() As String) '用于创建数据表的函数。第一个参数表名，第二个参数是所有的需要创建字段的集合 ('sysusetable','xm1 nvarchar(200),xm2  nvarchar(200)')
-        Dim tachkht As String = "tachkhtable"
-        tachkht = ta
         Dim bcunzai As Boolean = False
         If bcunzai = False Then '一定不存在
             Dim zhko As String = "" '用于存储具体所有的字段拼成的字符串
@@ -243,7 +239,6 @@ here:
             com = updstr
         End If
         Dim nums As Integer = -1
-        Dim zhens As Integer = 0
         Try  '向数据库中写入
             Dim sqld1 As SqlDataProvider.SqlDatabase = New SqlDataProvider.SqlDatabase(myCnn, "sbstud")
             nums = sqld1.ExecuteNonQuery0(com) '出错时ExecuteNonQuery0已显示信息并返回-1

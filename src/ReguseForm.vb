@@ -2,7 +2,6 @@ Imports xscqxt.SqlDataProvider
 
 Public Class ReguseForm
     Private Sub ButOK_Click(sender As System.Object, e As System.EventArgs) Handles ButOK.Click
-        Dim check As Boolean = False
         Dim sqlstr As String
         Dim sqlstr1 As String
         Dim data1 As Integer = -1

@@ -10,7 +10,6 @@ Public Class ServerForm
     Dim fipstrn As String = ""
     Dim fuseidn As String = ""
     Dim fusepawn As String = ""
-    Dim fsernamen As String = ""
     Dim netace As Boolean = False
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim demoCnn As SqlConnection
@@ -320,7 +319,6 @@ Public Class ServerForm
         End Try
     End Function
     Private Sub Butdbase_Click(sender As Object, e As EventArgs) Handles Butdbase.Click
-        Dim bflage As Boolean = False
         Dim sn As String = String.Format("{0}", "D:\mydata\studkq.mdf")
         If System.IO.File.Exists(sn) Then
             If InputBox("请输入密码" & hcf & "这里设置密码的目的是为了防止其它非管理员误操作删除数据库，造成较大的损失,与成志软件联系获取密码。", "新建数据库", "") = "pellenex" Then

@@ -139,7 +139,6 @@ Public Class SzForm
     End Sub
     ' 连接字符串加密
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim issaved As Boolean = False
         Dim ipsstr As String = jmstr(fipstr)
         Dim useidstr As String = jmstr(fuseid)
         Dim pawstr As String = jmstr(fusepaw)
@@ -218,7 +217,6 @@ Public Class SzForm
         Dim str1 As String
         Dim dt1 As DataTable
         Dim da() As String
-        Dim ss As Int32 = 0
         db1 = New SqlDatabase(myCnn, tab1)
         str1 = "select * from " & tab1
         db1.sqlstrs = str1
@@ -231,16 +229,13 @@ Public Class SzForm
         dt1.Clear()
         dt1 = Nothing
         Try
-            Dim temp As String() = fe
             Dim adds As String
             Dim baddstr As String = "ALTER table " & tab1 & " add "
             Dim addstr As String = ""
-            Dim adstr1 As String = ""
-            Dim strstr1 As String = ""
-            For I As Integer = temp.GetLowerBound(0) To temp.GetUpperBound(0)
-                adds = getfename(temp(I))
+            For I As Integer = fe.GetLowerBound(0) To fe.GetUpperBound(0)
+                adds = getfename(fe(I))
                 If Not da.Contains(adds) Then
-                    addstr += temp(I) + ","
+                    addstr += fe(I) + ","
                 End If
             Next
             If addstr = "" Then
@@ -289,11 +284,9 @@ Public Class SzForm
             MsgBox("密码不正确")
             Exit Sub
         End If
-        Dim ads1() As String = {"父亲名 varchar(50)", "父亲电话 varchar(50)", _
+        Dim ads() As String = {"父亲名 varchar(50)", "父亲电话 varchar(50)", _
                               "母亲名 varchar(50)", "母亲电话 varchar(50)"}
-        Dim ads() As String
         sjmsg = ""
-        ads = ads1
         addfel("stutable", ads, "学生信息表增加父亲名，父亲电话，母亲名，母亲电话 字段")
     End Sub
 

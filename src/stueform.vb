@@ -76,7 +76,6 @@ Public Class stueform
                 End If
 
                 Dim ytb As DataTable = sbxj.ds.Tables(tbxj)  '得到原来表的 结构
-                Dim Rn As Integer = ytb.Rows.Count
 
                 If myopenexcel.ShowDialog() = DialogResult.OK Then
                     Dim excelflename As String = myopenexcel.FileName
@@ -104,12 +103,6 @@ Public Class stueform
 
                     Dim uxh As String = ""
                     Dim uxms As String = ""
-                    Dim usql As String = ""
-                    Dim ubm As String = ""
-                    Dim umch As String = ""
-                    Dim upzxh As String = "学号"
-                    Dim objstr As Object = Nothing
-                    Dim uobjstr As Object = Nothing
 
                     MsgBox("Excel [" & System.IO.Path.GetFileName(excelflename) & "] 中的行数：" & hnum & " 列数：" & cnum)
                     For i As Integer = 0 To hnum - 1

@@ -1,4 +1,4 @@
-' Jobs 10-12: 考勤操作 (KqForm, CxsxxForm), 考勤浏览 (LlForm), 考勤统计 (TjForm), from their menus.
+' 考勤操作 (KqForm, CxsxxForm), 考勤浏览 (LlForm), 考勤统计 (TjForm), from their menus.
 Public Class AttendanceTests
     ' Marks the given grid rows of the period's column through the sheet's context menu item.
     Private Shared Sub Mark(ByVal k As KqForm, ByVal jcs As String, ByVal item As ToolStripItem, ByVal ParamArray rs As Integer())

@@ -1,4 +1,4 @@
-' Jobs 2, 3 and 19: server settings, the connection file, and 新建数据库 where no Windows server is.
+' Server settings, the connection file, and 新建数据库 where no Windows server is.
 Public Class ConnectionTests
     Private Shared Function OpenServerForm() As ServerForm
         Ui.Forms.LoginForm1.CheckBox1.Checked = True

@@ -1,4 +1,4 @@
-' Jobs 13 and 14: the File menu and tool bar (打印, 打印预览, 打印设置, 导出为Excel) and the Edit menu
+' The File menu and tool bar (打印, 打印预览, 打印设置, 导出为Excel) and the Edit menu
 ' (复制, 粘贴) on the grid of the window opened last.
 Public Class GridMenuTests
     ' 考勤统计 of 一(1)班 for week 1, with 张三 once late.

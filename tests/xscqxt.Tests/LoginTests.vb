@@ -1,4 +1,4 @@
-' Jobs 4, 5 and 8: registering a user, logging in, changing the password.
+' Registering a user, logging in, changing the password.
 Public Class LoginTests
     Private Shared Sub LogInAs(ByVal name As String, ByVal password As String)
         Dim login As LoginForm1 = Ui.Forms.LoginForm1

@@ -1,4 +1,4 @@
-' Jobs 15 to 18: the window and view menus, 注册, 关于 and 帮助.
+' The window and view menus, 注册, 关于 and 帮助.
 Public Class MainWindowTests
     <Fact>
     Public Sub WindowAndViewMenusArrangeNewWindowsAndToggleTheBars()

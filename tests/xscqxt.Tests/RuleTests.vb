@@ -1,4 +1,4 @@
-' The rules the jobs rest on: password encoding, the term and week, transactions, and the licence data.
+' The rules the program rests on: password encoding, the term and week, transactions, and the licence data.
 Public Class RuleTests
     Private Shared keepAlive As Form
 

@@ -1,6 +1,6 @@
-' Job 9: 基本设置 (SzForm) from the 基本设置 menu, and its 一键清除所有数据 (CleartableForm).
+' 基本设置 (SzForm) from the 基本设置 menu, and its 一键清除所有数据 (CleartableForm).
 Public Class SettingsTests
-    Private Shared Function Form() As SzForm
+    Private Shared Function OpenForm() As SzForm
         CloseForms()
         Return Ui.Run(Function()
                           Ui.Forms.MDIfrom.JbMItem.PerformClick()
@@ -19,7 +19,7 @@ Public Class SettingsTests
         kept.Insert(0, "DELETE FROM sztable WHERE xm1 IN ('学校名','周次')")
         Ui.Exec(kept(0))
         Try
-            Dim z = Form()
+            Dim z = OpenForm()
             Ui.Run(Sub()
                        z.TextBox1.Text = " "
                        z.Butschool.PerformClick()
@@ -64,7 +64,7 @@ Public Class SettingsTests
         Ui.LogIn()
         Seed()
         Sheet(2)
-        Dim z = Form()
+        Dim z = OpenForm()
         Ui.Run(Sub()
                    z.Textxq.Text = nowxnd
                    z.Texsc.Text = "x"
@@ -103,7 +103,7 @@ Public Class SettingsTests
                        Next
                    End Sub
         drop()
-        Dim z = Form()
+        Dim z = OpenForm()
         Ui.Run(Sub()
                    z.Button4.PerformClick()
                    z.Button4.PerformClick()
@@ -134,7 +134,7 @@ Public Class SettingsTests
         Seed()
         Sheet(1)
         Dim users = Cnt("SELECT COUNT(*) FROM usestr")
-        Dim z = Form()
+        Dim z = OpenForm()
         Dim c As CleartableForm = Nothing
         Ui.Run(Sub()
                    z.Button3.PerformClick()

@@ -1,4 +1,4 @@
-' Job 1: the program starts at its login window; 更多 shows 注册/服务器/帮助.
+' The program starts at its login window; 更多 shows 注册/服务器/帮助.
 Public Class StartTests
     <Fact>
     Public Sub LoginWindowComesUpAndMoreShowsItsButtons()

@@ -1,6 +1,6 @@
-' Job 6: 学生信息 (stueform) from the 学生信息 menu.
+' 学生信息 (stueform) from the 学生信息 menu.
 Public Class StudentTests
-    Private Shared Function Form() As stueform
+    Private Shared Function OpenForm() As stueform
         CloseForms()
         Return Ui.Run(Function()
                           Ui.Forms.MDIfrom.stuinfmenu.PerformClick()
@@ -9,7 +9,7 @@ Public Class StudentTests
     End Function
 
     ' Types a student into the grid's last row, as a user does.
-    Private Shared Sub Type(ByVal s As stueform, ByVal name As String, ByVal xh As String, ByVal bj As String)
+    Private Shared Sub EnterStudent(ByVal s As stueform, ByVal name As String, ByVal xh As String, ByVal bj As String)
         Dim v = View(s.Gridxj)
         v(1, v.Rows.Count - 1).Value = name
         v(2, v.Rows.Count - 2).Value = xh
@@ -20,13 +20,13 @@ Public Class StudentTests
     Public Sub ListAddDeleteSaveAndExportTemplate()
         Ui.LogIn()
         Seed()
-        Dim s = Form()
+        Dim s = OpenForm()
         Ui.Run(Sub()
                    Assert.Equal("4 人", s.Labrs.Text)
                    Assert.Equal("ID|姓名|学号|性别|年级|班级|住址", Lines(s.Gridxj)(0))
                    Assert.EndsWith("|赵六|S101|女|二年级|二(1)班|", Lines(s.Gridxj)(4))
                    s.Button1.PerformClick()
-                   Type(s, "孙七", "S004", "一(1)班")
+                   EnterStudent(s, "孙七", "S004", "一(1)班")
                    s.Button17.PerformClick()
                End Sub, "ok", "ok")
         Assert.True(Ui.Said("请直接在最后一行录入") AndAlso Ui.Said("保存成功"))
@@ -56,7 +56,7 @@ Public Class StudentTests
     Public Sub StudentTypedAfterMessageIsSaved()
         Ui.LogIn()
         Seed()
-        Dim s = Form()
+        Dim s = OpenForm()
         Ui.Run(Sub() MouseClick(s.Button1), "ok")
         For Each xh In {"S004", "S005"}
             Ui.Run(Sub() CellClick(s.Gridxj, s.Gridxj.Rows - 1, 2))
@@ -77,9 +77,9 @@ Public Class StudentTests
         Dim id = Cnt("SELECT MAX(ID) FROM stutable")
         Ui.Exec("DELETE FROM stutable WHERE 学号='S900'",
                 "INSERT INTO stutable (ID,姓名,学号,班级) VALUES (" & id + 1 & ",'周八','S005','一(1)班')")
-        Dim s = Form()
+        Dim s = OpenForm()
         Ui.Run(Sub()
-                   Type(s, "孙七", "S004", "一(1)班")
+                   EnterStudent(s, "孙七", "S004", "一(1)班")
                    s.Button17.PerformClick()
                End Sub, "ok", "ok")
         Assert.True(Ui.Said("保存失败") AndAlso Ui.Said("主键字段内容重复"))
@@ -93,9 +93,9 @@ Public Class StudentTests
     Public Sub FailedSaveKeepsTypedStudent()
         Ui.LogIn()
         Seed()
-        Dim s = Form()
+        Dim s = OpenForm()
         Ui.Run(Sub()
-                   Type(s, "孙七", Nothing, "一(1)班")
+                   EnterStudent(s, "孙七", Nothing, "一(1)班")
                    s.Button17.PerformClick()
                    Assert.Equal(RowOf(s.Gridxj, 2, "孙七"), s.Gridxj.Rows - 2)
                    View(s.Gridxj)(2, s.Gridxj.Rows - 3).Value = "S004"
@@ -112,7 +112,7 @@ Public Class StudentTests
     Public Sub ExcelImportFailsAndImportsNothing()
         Ui.LogIn()
         Seed()
-        Dim s = Form()
+        Dim s = OpenForm()
         Dim xls = "/tmp/xscqxt-import.xls"
         IO.File.Delete(xls)
         Ui.Run(Sub() s.OutexcelBut.PerformClick(), "file:" & xls)

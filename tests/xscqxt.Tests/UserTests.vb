@@ -1,7 +1,7 @@
-' Job 7: 用户管理 (UserForm) from the 用户管理 menu, as admin.
+' 用户管理 (UserForm) from the 用户管理 menu, as admin.
 Public Class UserTests
     ' Users admin, adminstr, the unapproved 新人 (newbie) and the approved 老师 (teacher1); classes from Seed.
-    Private Shared Function Form() As UserForm
+    Private Shared Function OpenForm() As UserForm
         Ui.LogIn()
         Seed()
         Ui.Exec("DELETE FROM usestr WHERE 用户名 NOT IN ('admin','adminstr')",
@@ -20,7 +20,7 @@ Public Class UserTests
 
     <Fact>
     Public Sub FiltersAndApproval()
-        Dim u = Form()
+        Dim u = OpenForm()
         Ui.Run(Sub()
                    Assert.Equal("newbie", Names(u))
                    u.YshRaBut.Checked = True
@@ -44,7 +44,7 @@ Public Class UserTests
     ' approved with the password 123456; kept only after 保存.
     <Fact>
     Public Sub GenerateMakesClassUsersAndTenLeaders()
-        Dim u = Form()
+        Dim u = OpenForm()
         Ui.Run(Sub()
                    Assert.Equal({"一(1)班", "二(1)班"}, u.CheBoxbj.Items.Cast(Of String).ToArray())
                    u.CheBoxbj.SetItemChecked(1, True)
@@ -69,7 +69,7 @@ Public Class UserTests
     ' 删除 asks first, then refuses the logged-in user and the two administrators; another user goes on 保存.
     <Fact>
     Public Sub DeleteRefusesYourselfAndAdministrators()
-        Dim u = Form()
+        Dim u = OpenForm()
         Ui.Run(Sub()
                    u.QbRaBut.Checked = True
                    For Each n In {"admin", "adminstr", "newbie", "teacher1"}

@@ -1,6 +1,6 @@
-' Steps shared by the tests of jobs 6 to 14: data set up through SQL, the forms' grids read and
+' Steps shared by the tests of the program's windows: data set up through SQL, the forms' grids read and
 ' selected through the DataGridView inside the grid, child forms closed before a test opens them anew.
-Friend Module JobSteps
+Friend Module TestSteps
     Public Function Cnt(ByVal sql As String) As Integer
         Return CInt(Ui.Sql(sql).Rows(0)(0))
     End Function

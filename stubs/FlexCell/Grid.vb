@@ -52,7 +52,7 @@ Public Class Grid
     Private mRowNumbers As Boolean
     Private mFixedSel As Color = SystemColors.ControlDark
     Private mFixedBorder As Color = SystemColors.ControlDark
-    Private mExtend, mSort As Boolean
+    Private mExtendLastCol, mAllowUserSort As Boolean
 
     Public ReadOnly Property ReportTitles As New ReportTitles
     Public ReadOnly Property PageSetup As New PageSetup
@@ -174,10 +174,10 @@ Public Class Grid
     ' The last visible column fills the rest of the grid's width.
     Public Property ExtendLastCol As Boolean
         Get
-            Return mExtend
+            Return mExtendLastCol
         End Get
         Set(ByVal value As Boolean)
-            mExtend = value
+            mExtendLastCol = value
             ApplyColumns()
         End Set
     End Property
@@ -185,10 +185,10 @@ Public Class Grid
     ' A click on a column header sorts by that column.
     Public Property AllowUserSort As Boolean
         Get
-            Return mSort
+            Return mAllowUserSort
         End Get
         Set(ByVal value As Boolean)
-            mSort = value
+            mAllowUserSort = value
             ApplyColumns()
         End Set
     End Property
@@ -277,11 +277,11 @@ Public Class Grid
     Private Sub ApplyColumns()
         Dim last As DataGridViewColumn = Nothing
         For Each col As DataGridViewColumn In View.Columns
-            col.SortMode = If(mSort, DataGridViewColumnSortMode.Programmatic, DataGridViewColumnSortMode.NotSortable)
+            col.SortMode = If(mAllowUserSort, DataGridViewColumnSortMode.Programmatic, DataGridViewColumnSortMode.NotSortable)
             col.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet
             If col.Visible Then last = col
         Next
-        If mExtend AndAlso last IsNot Nothing Then last.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        If mExtendLastCol AndAlso last IsNot Nothing Then last.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
     End Sub
 
     Private Function RowValues(ByVal drv As DataRowView) As Object()
@@ -382,7 +382,7 @@ Public Class Grid
 
     ' With AllowUserSort, a click on a column header sorts the DataView by that column.
     Private Sub View_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles View.ColumnHeaderMouseClick
-        If Not mSort OrElse Data Is Nothing Then Return
+        If Not mAllowUserSort OrElse Data Is Nothing Then Return
         Dim col = View.Columns(e.ColumnIndex)
         Dim asc = col.HeaderCell.SortGlyphDirection <> SortOrder.Ascending
         For Each c As DataGridViewColumn In View.Columns

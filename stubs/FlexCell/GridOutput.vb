@@ -3,19 +3,19 @@
 ' and its export to an Excel 97-2003 workbook (NPOI).
 Partial Public Class Grid
     ' Layout of the job being printed: printed columns (-1 the row-number column), the first data
-    ' row of each page, the last data row, the page being drawn, sizes in 1/100 inch (pK: pixels to
-    ' them, scaled to fit the width), the text scale pU and the margins.
+    ' row of each page, the last data row, the page being drawn, sizes in 1/100 inch (pScale: pixels
+    ' to them, scaled to fit the width), the text scale pTextScale and the margins.
     Private pCols As List(Of Integer), pStarts As List(Of Integer), pLast, pPage As Integer
-    Private pK, pRowH, pHeadH, pLeft, pWidth, pU As Single
+    Private pScale, pRowH, pHeadH, pLeft, pWidth, pTextScale As Single
     Private pFont As Font
     Private pMargins As Rectangle
 
     ' Centimetres to hundredths of an inch.
-    Private Shared Function Hi(ByVal cm As Double) As Integer
+    Private Shared Function CmToHundredths(ByVal cm As Double) As Integer
         Return CInt(cm * 100 / 2.54)
     End Function
 
-    Private Shared Function Cm(ByVal hundredths As Integer) As Double
+    Private Shared Function HundredthsToCm(ByVal hundredths As Integer) As Double
         Return Math.Round(hundredths * 2.54 / 100, 1)
     End Function
 
@@ -29,7 +29,7 @@ Partial Public Class Grid
         doc.DocumentName = PageSetup.DocumentName
         With doc.DefaultPageSettings
             .Landscape = PageSetup.Landscape
-            .Margins = New Margins(Hi(PageSetup.LeftMargin), Hi(PageSetup.RightMargin), Hi(PageSetup.TopMargin), Hi(PageSetup.BottomMargin))
+            .Margins = New Margins(CmToHundredths(PageSetup.LeftMargin), CmToHundredths(PageSetup.RightMargin), CmToHundredths(PageSetup.TopMargin), CmToHundredths(PageSetup.BottomMargin))
         End With
         AddHandler doc.BeginPrint, Sub() pPage = 0
         AddHandler doc.PrintPage, AddressOf PrintPage
@@ -57,10 +57,10 @@ Partial Public Class Grid
             If dlg.ShowDialog() <> DialogResult.OK Then Return
             With dlg.PageSettings
                 PageSetup.Landscape = .Landscape
-                PageSetup.LeftMargin = Cm(.Margins.Left)
-                PageSetup.RightMargin = Cm(.Margins.Right)
-                PageSetup.TopMargin = Cm(.Margins.Top)
-                PageSetup.BottomMargin = Cm(.Margins.Bottom)
+                PageSetup.LeftMargin = HundredthsToCm(.Margins.Left)
+                PageSetup.RightMargin = HundredthsToCm(.Margins.Right)
+                PageSetup.TopMargin = HundredthsToCm(.Margins.Top)
+                PageSetup.BottomMargin = HundredthsToCm(.Margins.Bottom)
             End With
         End Using
     End Sub
@@ -90,12 +90,12 @@ Partial Public Class Grid
         For Each c In pCols
             w += ColWidth(c)
         Next
-        pK = 100.0F / 96 * Math.Min(1.0F, m.Width / Math.Max(1.0F, w * 100 / 96))
-        pWidth = w * pK
+        pScale = 100.0F / 96 * Math.Min(1.0F, m.Width / Math.Max(1.0F, w * 100 / 96))
+        pWidth = w * pScale
         pLeft = If(PageSetup.CenterHorizontally, m.Left + (m.Width - pWidth) / 2, m.Left)
-        pRowH = View.RowTemplate.Height * pK
-        pHeadH = View.ColumnHeadersHeight * pK
-        pFont = New Font(DefaultFont.FontFamily, DefaultFont.SizeInPoints * pK * 96 / 100, DefaultFont.Style, GraphicsUnit.Point)
+        pRowH = View.RowTemplate.Height * pScale
+        pHeadH = View.ColumnHeadersHeight * pScale
+        pFont = New Font(DefaultFont.FontFamily, DefaultFont.SizeInPoints * pScale * 96 / 100, DefaultFont.Style, GraphicsUnit.Point)
         pLast = DataRows()
         Dim t = Math.Min(PageSetup.PrintTitleRows, pLast)
         pStarts = New List(Of Integer)
@@ -118,7 +118,7 @@ Partial Public Class Grid
     End Function
 
     Private Function TableTop(ByVal page As Integer) As Single
-        Return Math.Max(pMargins.Top, Hi(PageSetup.HeaderMargin) + TitlesHeight(page))
+        Return Math.Max(pMargins.Top, CmToHundredths(PageSetup.HeaderMargin) + TitlesHeight(page))
     End Function
 
     Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
@@ -133,11 +133,11 @@ Partial Public Class Grid
         pMargins = New Rectangle(ps.Margins.Left, ps.Margins.Top, pw - ps.Margins.Left - ps.Margins.Right, ph - ps.Margins.Top - ps.Margins.Bottom)
         Dim m = pMargins
         Dim mono = Type.GetType("Mono.Runtime") IsNot Nothing, preview = CType(sender, PrintDocument).PrintController.IsPreview
-        pU = If(mono AndAlso Not preview, 0.72F, 1)
+        pTextScale = If(mono AndAlso Not preview, 0.72F, 1)
         ' Mono's preview pages are portrait whatever the orientation: a landscape page is shrunk to fit.
         If mono AndAlso preview AndAlso ps.Landscape Then g.ScaleTransform(CSng(ph / pw), CSng(ph / pw))
         If pPage = 0 Then PlanPages()
-        Dim y As Single = Hi(PageSetup.HeaderMargin)
+        Dim y As Single = CmToHundredths(PageSetup.HeaderMargin)
         For Each t In ReportTitles.Items
             If pPage > 0 AndAlso Not t.AllPages Then Continue For
             Dim h = TitleHeight(t)
@@ -174,7 +174,7 @@ Partial Public Class Grid
         If PageSetup.CenterFooter <> "" Then
             Dim text = PageSetup.CenterFooter.Replace("&n", CStr(pStarts.Count)).Replace("&p", CStr(pPage + 1))
             Dim fh = pFont.GetHeight(100)
-            DrawText(g, text, pFont, Brushes.Black, New RectangleF(m.Left, ph - Hi(PageSetup.FooterMargin) - fh, m.Width, fh), StringAlignment.Center)
+            DrawText(g, text, pFont, Brushes.Black, New RectangleF(m.Left, ph - CmToHundredths(PageSetup.FooterMargin) - fh, m.Width, fh), StringAlignment.Center)
         End If
         pPage += 1
         e.HasMorePages = pPage < pStarts.Count
@@ -184,7 +184,7 @@ Partial Public Class Grid
     Private Sub PrintRow(ByVal g As Graphics, ByVal r As Integer, ByVal y As Single, ByVal h As Single)
         Dim x = pLeft, bw = PageSetup.BlackAndWhite
         For Each c In pCols
-            Dim w = ColWidth(c) * pK
+            Dim w = ColWidth(c) * pScale
             Dim rc As New RectangleF(x, y, w, h)
             Dim fixed = r = 0 OrElse c < 0
             Dim text = GetText(r, c + 1)
@@ -216,12 +216,12 @@ Partial Public Class Grid
     Private Sub DrawText(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal b As Brush, ByVal rc As RectangleF, ByVal a As StringAlignment)
         rc.Inflate(-2, 0)
         Using sf As New StringFormat With {.Alignment = a, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
-            If pU = 1 Then
+            If pTextScale = 1 Then
                 g.DrawString(text, f, b, rc, sf)
             Else
                 g.PageUnit = GraphicsUnit.Point
-                Using f2 As New Font(f.FontFamily, f.SizeInPoints * pU, f.Style)
-                    g.DrawString(text, f2, b, New RectangleF(rc.X * pU, rc.Y * pU, rc.Width * pU, rc.Height * pU), sf)
+                Using f2 As New Font(f.FontFamily, f.SizeInPoints * pTextScale, f.Style)
+                    g.DrawString(text, f2, b, New RectangleF(rc.X * pTextScale, rc.Y * pTextScale, rc.Width * pTextScale, rc.Height * pTextScale), sf)
                 End Using
                 g.PageUnit = GraphicsUnit.Display
             End If

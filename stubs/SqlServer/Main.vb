@@ -32,16 +32,16 @@ End Module
 
 ' One client connection and the PostgreSQL connection that its login opened.
 Class Session
-    Dim P As New Packets, Pg As NpgsqlConnection, InTran As Boolean, Tran As Long
+    Dim Wire As New Packets, Pg As NpgsqlConnection, InTran As Boolean, Tran As Long
     Dim FmtOnly As Boolean, Browse As Boolean
     Shared Loaded As Boolean, TranIds As Long
 
     Sub Run(client As TcpClient)
         Try
-            client.NoDelay = True : P.S = client.GetStream()
+            client.NoDelay = True : Wire.NetStream = client.GetStream()
             If Not Login() Then Return
             Do
-                Dim type As Byte, status As Byte, m = P.Read(type, status)
+                Dim type As Byte, status As Byte, m = Wire.Read(type, status)
                 If m Is Nothing Then Exit Do
                 If Trace Then Log("request type " & type & ", status " & status & If(InTran, ", in transaction", ""))
                 Dim o As New Tokens
@@ -52,14 +52,14 @@ Class Session
                 End If
                 Select Case type
                     Case 1
-                        Dim r = Rd.AfterHeaders(m)
-                        Batch(o, r.Str((m.Length - r.P) \ 2), Nothing, &HFD)
-                    Case 3 : Rpc(o, Rd.AfterHeaders(m))
-                    Case 14 : TranManager(o, Rd.AfterHeaders(m))
+                        Dim r = PayloadReader.AfterHeaders(m)
+                        Batch(o, r.Str((m.Length - r.Pos) \ 2), Nothing, &HFD)
+                    Case 3 : Rpc(o, PayloadReader.AfterHeaders(m))
+                    Case 14 : TranManager(o, PayloadReader.AfterHeaders(m))
                     Case 6 : o.Done(&HFD, &H20, 0, 0) ' attention
                     Case Else : o.Err(50000, 16, "request type " & type & " is not supported") : o.Done(&HFD, 2, 0, 0)
                 End Select
-                P.Send(4, o.Final())
+                Wire.Send(4, o.Final())
             Loop
         Catch ex As Exception
             Log("connection ended: " & ex.Message)
@@ -70,12 +70,12 @@ Class Session
     End Sub
 
     Function Login() As Boolean
-        Dim type As Byte, status As Byte, m = P.Read(type, status)
+        Dim type As Byte, status As Byte, m = Wire.Read(type, status)
         If m IsNot Nothing AndAlso type = &H12 Then
             ' PRELOGIN: version, encryption not supported (so no TLS), instance, thread id, no MARS.
-            P.Send(4, {0, 0, 26, 0, 6, 1, 0, 32, 0, 1, 2, 0, 33, 0, 1, 3, 0, 34, 0, 0, 4, 0, 34, 0, 1, &HFF,
+            Wire.Send(4, {0, 0, 26, 0, 6, 1, 0, 32, 0, 1, 2, 0, 33, 0, 1, 3, 0, 34, 0, 0, 4, 0, 34, 0, 1, &HFF,
                        12, 0, 0, 0, 0, 0, 2, 0, 0})
-            m = P.Read(type, status)
+            m = Wire.Read(type, status)
         End If
         If m Is Nothing OrElse type <> &H10 Then Return False
         Dim f = Function(at As Integer) Encoding.Unicode.GetString(m, BitConverter.ToUInt16(m, at), BitConverter.ToUInt16(m, at + 2) * 2)
@@ -91,7 +91,7 @@ Class Session
         Catch ex As Exception
             Log("login failed for " & user & ": " & ex.Message)
             o.Err(18456, 14, "Login failed for user '" & user & "'.") : o.Done(&HFD, 2, 0, 0)
-            P.Send(4, o.Final())
+            Wire.Send(4, o.Final())
             Return False
         End Try
         LoadScript()
@@ -100,8 +100,8 @@ Class Session
         Dim size = BitConverter.ToInt32(m, 8)
         If size < 512 OrElse size > 32767 Then size = 4096
         o.EnvStr(4, CStr(size), "4096") : o.Done(&HFD, 0, 0, 0)
-        P.Send(4, o.Final())
-        P.Size = size
+        Wire.Send(4, o.Final())
+        Wire.Size = size
         Log("login " & user & " to " & db)
         Return True
     End Function
@@ -131,12 +131,12 @@ Class Session
     End Sub
 
     ' RPC: sp_executesql with its statement, its declarations and the parameter values.
-    Sub Rpc(o As Tokens, r As Rd)
+    Sub Rpc(o As Tokens, r As PayloadReader)
         Dim n = r.U16(), proc = If(n = &HFFFF, "#" & r.U16(), r.Str(n))
         r.U16()
         Dim names As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase), vals As New List(Of NpgsqlParameter)
         Try
-            While r.P < r.B.Length AndAlso r.B(r.P) <> &H80 AndAlso r.B(r.P) <> &HFF
+            While r.Pos < r.Payload.Length AndAlso r.Payload(r.Pos) <> &H80 AndAlso r.Payload(r.Pos) <> &HFF
                 Dim name = r.Str(r.U8()), t As NpgsqlTypes.NpgsqlDbType
                 r.U8()
                 Dim v = r.Value(t)
@@ -149,7 +149,7 @@ Class Session
         End Try
         If proc = "#10" OrElse proc.EndsWith("sp_executesql", StringComparison.OrdinalIgnoreCase) Then
             Batch(o, vals(0).Value, names, &HFF, vals.Skip(2).ToList())
-            o.W.Write(CByte(&H79)) : o.W.Write(0) ' RETURNSTATUS
+            o.Writer.Write(CByte(&H79)) : o.Writer.Write(0) ' RETURNSTATUS
         Else
             o.Err(2812, 16, "Could not find stored procedure '" & proc & "'.")
         End If
@@ -176,7 +176,7 @@ Class Session
         If Trace Then Log("sql: " & sql)
         If InTran Then Exec("SAVEPOINT tds_statement")
         Try
-            Dim bc As New NpgsqlBatchCommand(sql), rows As New Tokens, cols As List(Of Col) = Nothing, count = 0L
+            Dim bc As New NpgsqlBatchCommand(sql), rows As New Tokens, cols As List(Of ResultColumn) = Nothing, count = 0L
             If vals IsNot Nothing Then
                 For Each v In vals
                     bc.Parameters.Add(New NpgsqlParameter With {.Value = v.Value, .NpgsqlDbType = v.NpgsqlDbType})
@@ -186,7 +186,7 @@ Class Session
                 b.BatchCommands.Add(bc)
                 Using rd = b.ExecuteReader(If(FmtOnly, CommandBehavior.SchemaOnly, CommandBehavior.Default))
                     If rd.FieldCount > 0 Then
-                        cols = rd.GetColumnSchema().Select(Function(c) New Col(c)).ToList()
+                        cols = rd.GetColumnSchema().Select(Function(c) New ResultColumn(c)).ToList()
                         While rd.Read()
                             rows.Row(cols, rd) : count += 1
                         End While
@@ -201,7 +201,7 @@ Class Session
                 Dim tables = If(Browse, BrowseInfo(cols), Nothing)
                 o.ColMetadata(cols)
                 If tables IsNot Nothing Then o.BrowseInfo(cols, tables)
-                rows.M.WriteTo(o.M)
+                rows.Buffer.WriteTo(o.Buffer)
             End If
             Dim cmd = 0
             Select Case bc.StatementType
@@ -242,7 +242,7 @@ Class Session
     End Function
 
     ' Browse mode: base table, base column, key, identity and nullability from PostgreSQL's catalog.
-    Function BrowseInfo(cols As List(Of Col)) As List(Of String)
+    Function BrowseInfo(cols As List(Of ResultColumn)) As List(Of String)
         Dim tables As New List(Of String), oids = cols.Where(Function(c) c.Oid <> 0).Select(Function(c) CLng(c.Oid)).Distinct().ToArray()
         Dim info As New Dictionary(Of String, Object())
         Using c As New NpgsqlCommand("select a.attrelid::int8, a.attnum, c.relname::text, a.attname::text, a.attnotnull, " &
@@ -273,7 +273,7 @@ Class Session
     End Function
 
     ' Transaction manager requests of SqlConnection.BeginTransaction, Commit and Rollback.
-    Sub TranManager(o As Tokens, r As Rd)
+    Sub TranManager(o As Tokens, r As PayloadReader)
         Dim req = r.U16()
         Try
             Select Case req
@@ -286,7 +286,7 @@ Class Session
                         Exec(If(req = 7, "COMMIT", "ROLLBACK")) : InTran = False
                         o.EnvBin(If(req = 7, 9, 10), {}, BitConverter.GetBytes(Tran))
                     End If
-                    If r.P < r.B.Length AndAlso (r.U8() And 1) = 1 Then Begin(o, r.U8())
+                    If r.Pos < r.Payload.Length AndAlso (r.U8() And 1) = 1 Then Begin(o, r.U8())
                 Case 9 : Exec("SAVEPOINT """ & r.Str(r.U8()) & """")
                 Case Else : o.Err(50000, 16, "transaction request " & req & " is not supported")
             End Select
